@@ -52,55 +52,6 @@ Partial Public Class frmPrincipal
     Public tabcompara As DataTable
     Public myIIS As myIIS_Server
 
-    Private _strFirebird32 As String
-    Public Property strFirebird32() As String
-        Get
-            Return _strFirebird32
-        End Get
-        Set(ByVal value As String)
-            _strFirebird32 = value
-        End Set
-    End Property
-
-    Private _strFirebird64 As String
-    Public Property strFirebird64() As String
-        Get
-            Return _strFirebird64
-        End Get
-        Set(ByVal value As String)
-            _strFirebird64 = value
-        End Set
-    End Property
-
-    Private _strBancoVazio As String
-    Public Property strBancoVazio() As String
-        Get
-            Return _strBancoVazio
-        End Get
-        Set(ByVal value As String)
-            _strBancoVazio = value
-        End Set
-    End Property
-
-    Private _strHTTP1 As String
-    Public Property strHTTP1() As String
-        Get
-            Return _strHTTP1
-        End Get
-        Set(ByVal value As String)
-            _strHTTP1 = value
-        End Set
-    End Property
-
-    Private _strHTTP2 As String
-    Public Property strHTTP2() As String
-        Get
-            Return _strHTTP2
-        End Get
-        Set(ByVal value As String)
-            _strHTTP2 = value
-        End Set
-    End Property
     Public Acao As String
 
     Private Sub frmPrincipal_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
@@ -147,11 +98,11 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnSair.Click
         Me.Close()
     End Sub
 
-    Private Sub btnVoltarEtapa1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnVoltarEtapa1_Click(sender As System.Object, e As System.EventArgs) Handles btnVoltarEtapa1.Click
         tbPrin.TabPages.Remove(tabPageEtapa1)
         tbPrin.TabPages.Add(tabPageInicio)
 
@@ -181,7 +132,7 @@ Partial Public Class frmPrincipal
     ''' Validates step 1. Given a package file, this unpacks it and jumps straight to step 3;
     ''' otherwise it goes to step 2 and starts the download.
     ''' </summary>
-    Private Sub btnProximoEtapa1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnProximoEtapa1_Click(sender As System.Object, e As System.EventArgs) Handles btnProximoEtapa1.Click
         Dim diri As DirectoryInfo
         Dim diri2 As DirectoryInfo
         Dim diri3 As DirectoryInfo
@@ -318,13 +269,13 @@ Partial Public Class frmPrincipal
         btnDownload_Click(sender, e)
     End Sub
 
-    Private Sub btnVoltarEtapa2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnVoltarEtapa2_Click(sender As System.Object, e As System.EventArgs) Handles btnVoltarEtapa2.Click
         tbPrin.TabPages.Remove(tabPageEtapa2)
         tbPrin.TabPages.Add(tabPageEtapa1)
     End Sub
 
 
-    Private Sub btnProximoEtapa2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnProximoEtapa2_Click(sender As System.Object, e As System.EventArgs) Handles btnProximoEtapa2.Click
         tbPrin.TabPages.Remove(tabPageEtapa2)
         tbPrin.TabPages.Add(tabPageEtapa3)
 
@@ -339,7 +290,7 @@ Partial Public Class frmPrincipal
     ''' Goes from step 3 to the next page. Install opens the configuration tab. Update runs pending
     ''' TABDEF scripts and then the synchronization check.
     ''' </summary>
-    Private Sub btnProximoEtapa3_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnProximoEtapa3_Click(sender As System.Object, e As System.EventArgs) Handles btnProximoEtapa3.Click
         btnBD.Image = My.Resources.pasta
         btnDLL.Image = My.Resources.pasta
 

@@ -15,7 +15,7 @@ Partial Public Class frmPrincipal
     Friend WithEvents txtPassword As System.Windows.Forms.TextBox
     Friend WithEvents txtUserName As System.Windows.Forms.TextBox
 
-    Private Sub btnIdentificarApp_Click(sender As Object, e As EventArgs)
+    Private Sub btnIdentificarApp_Click(sender As Object, e As EventArgs) Handles btnIdentificarApp.Click
         Dim LinhaInicial As Integer = 0
 
         Dim PastaLocal As String
@@ -246,7 +246,7 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub btnEtapa1_Click(sender As Object, e As EventArgs)
+    Private Sub btnEtapa1_Click(sender As Object, e As EventArgs) Handles btnEtapa1.Click
 
         If Not CheckForInternetConnection(strHTTP1) Then
             If Not CheckForInternetConnection(strHTTP2) Then
@@ -297,7 +297,7 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub btnDownload_Click(sender As Object, e As EventArgs)
+    Private Sub btnDownload_Click(sender As Object, e As EventArgs) Handles btnDownload.Click
 
         Dim LinhasApp As Integer = 0
         Dim ProgressoDL As Integer = 0

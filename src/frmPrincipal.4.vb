@@ -15,7 +15,7 @@ Partial Public Class frmPrincipal
     Friend WithEvents pb As System.Windows.Forms.ProgressBar
     Friend WithEvents caminho As FolderBrowserDialog
 
-    Private Sub btnAtualizar_Click(sender As Object, e As EventArgs)
+    Private Sub btnAtualizar_Click(sender As Object, e As EventArgs) Handles btnAtualizar.Click
         Dim i As Integer = 0
         Dim Arquivo As String
         Dim NomeZip As String
@@ -227,7 +227,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub btnVoltarEtapa3_Click(sender As Object, e As EventArgs)
+    Private Sub btnVoltarEtapa3_Click(sender As Object, e As EventArgs) Handles btnVoltarEtapa3.Click
         tbPrin.TabPages.Remove(tabPageEtapa3)
         tbPrin.TabPages.Add(tabPageEtapa2)
     End Sub
@@ -332,7 +332,7 @@ Partial Public Class frmPrincipal
         Return retorno
     End Function
 
-    Private Sub picNET_Click(sender As Object, e As EventArgs)
+    Private Sub picNET_Click(sender As Object, e As EventArgs) Handles picNET.Click
         If Not CheckForInternetConnection("") Then
             MsgBox("Serão feitas tentativas de conexão com a internet a cada 3 segundos até que a conexão seja novamente reestabelecida.")
             lNet.Visible = True
@@ -341,7 +341,7 @@ Partial Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub tTestaNet_Tick(sender As Object, e As EventArgs)
+    Private Sub tTestaNet_Tick(sender As Object, e As EventArgs) Handles tTestaNet.Tick
         If Not CheckForInternetConnection("") Then
             picNET.Image = picNET.ErrorImage
             lNet.Text = Tentativas.ToString()

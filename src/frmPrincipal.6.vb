@@ -291,7 +291,7 @@ Partial Public Class frmPrincipal
         tbPrin.TabPages.Add(tabPageFinaliza)
         If Acao = "I" Then btnAbrirSites_Click(sender, e)
     End Sub
-    Private Sub chkRemoto_Click(sender As Object, e As EventArgs)
+    Private Sub chkRemoto_Click(sender As Object, e As EventArgs) Handles chkRemoto.Click
         Dim Host As String = txtFB.Text.Trim()
 
         If Host = "" Then
