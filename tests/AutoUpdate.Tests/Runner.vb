@@ -1,0 +1,148 @@
+Imports System.Reflection
+Imports System.Reflection.Emit
+
+''' <summary>Marks a test: a Public Sub of a class in this assembly.</summary>
+<AttributeUsage(AttributeTargets.Method)>
+Public Class TesteAttribute
+    Inherits Attribute
+End Class
+
+''' <summary>
+''' Runs every test in a fresh state: its own IIS configuration, an empty served folder, the
+''' program's folder as the build left it. MessageBoxes are answered (Resposta, No unless a test
+''' says otherwise) and their texts kept in Mensagens; a file or folder dialog is handed to
+''' AoDialogo. Prints "N passed, N failed".
+''' </summary>
+Public Module Runner
+    Public ReadOnly Programa As String = Application.StartupPath
+    Public ReadOnly Raiz As String = Path.Combine(Path.GetTempPath(), "autoupdate-tests")
+    Public ReadOnly Web As String = Path.Combine(Raiz, "web")
+    Public Pasta As String
+    Public Mensagens As New List(Of String)
+    Public Resposta As DialogResult
+    Public AoDialogo As Func(Of CommonDialog, DialogResult)
+    Public Servidor As StubServer
+    Public Const Banco As String = "/var/lib/firebird/3.0/data/sgc.fdb"
+    Private WithEvents relogio As New Timer With {.Interval = 100}
+
+    <STAThread>
+    Public Function Main(args As String()) As Integer
+        If Directory.Exists(Raiz) Then Directory.Delete(Raiz, True)
+        Directory.CreateDirectory(Web)
+        Servidor = New StubServer(Web, 0)
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & Servidor.Porta & "/")
+        Dim original As String() = Directory.GetFileSystemEntries(Programa)
+        relogio.Start()
+        Dim passaram As Integer = 0, falharam As Integer = 0
+        For Each tipo As Type In GetType(Runner).Assembly.GetTypes()
+            For Each teste As MethodInfo In tipo.GetMethods().Where(Function(m) m.IsDefined(GetType(TesteAttribute)))
+                If args.Length > 0 AndAlso Not teste.Name.Contains(args(0)) Then Continue For
+                Pasta = Path.Combine(Raiz, tipo.Name & "." & teste.Name)
+                Directory.CreateDirectory(Pasta)
+                Environment.SetEnvironmentVariable("IIS_APPLICATIONHOST_CONFIG", Path.Combine(Pasta, "iis", "applicationHost.config"))
+                Mensagens.Clear()
+                Resposta = DialogResult.No
+                AoDialogo = Nothing
+                Try
+                    teste.Invoke(Activator.CreateInstance(tipo), Nothing)
+                    passaram += 1
+                    Console.WriteLine("PASS " & tipo.Name & "." & teste.Name)
+                Catch ex As TargetInvocationException
+                    falharam += 1
+                    Console.WriteLine("FAIL " & tipo.Name & "." & teste.Name & ": " & ex.InnerException.ToString())
+                    Console.WriteLine("     messages: " & String.Join(" | ", Mensagens))
+                End Try
+                For Each aberto As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    aberto.Dispose()
+                Next
+                For Each criado As String In Directory.GetFileSystemEntries(Programa).Except(original)
+                    If Directory.Exists(criado) Then Directory.Delete(criado, True) Else File.Delete(criado)
+                Next
+                For Each servido As String In Directory.GetFileSystemEntries(Web)
+                    If Directory.Exists(servido) Then Directory.Delete(servido, True) Else File.Delete(servido)
+                Next
+            Next
+        Next
+        Console.WriteLine(passaram & " passed, " & falharam & " failed")
+        Return If(falharam = 0, 0, 1)
+    End Function
+
+    Private Sub relogio_Tick(sender As Object, e As EventArgs) Handles relogio.Tick
+        For Each aberto As Form In Application.OpenForms.Cast(Of Form).ToList()
+            Select Case aberto.GetType().Name
+                Case "MessageBoxForm"
+                    Mensagens.Add(CStr(aberto.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(aberto)))
+                    aberto.DialogResult = Resposta
+                Case "DialogForm"
+                    Dim dono As CommonDialog = aberto.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(aberto)
+                    aberto.DialogResult = If(AoDialogo Is Nothing, DialogResult.Cancel, AoDialogo(dono))
+            End Select
+        Next
+    End Sub
+
+    ''' <summary>Lets the window work until the condition holds; fails after the seconds given.</summary>
+    Public Sub Esperar(condicao As Func(Of Boolean), Optional segundos As Integer = 20)
+        Dim limite As Date = Date.Now.AddSeconds(segundos)
+        Do Until condicao()
+            If Date.Now > limite Then Throw New TimeoutException("the window did not get there in " & segundos & " s")
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Public Sub Confirma(condicao As Boolean, oque As String)
+        If Not condicao Then Throw New Exception("expected: " & oque)
+    End Sub
+
+    ''' <summary>frmPrincipal, shown as the program shows it at its start.</summary>
+    Public Function Abrir() As frmPrincipal
+        Dim janela As New frmPrincipal()
+        janela.Show()
+        Application.DoEvents()
+        Return janela
+    End Function
+
+    ''' <summary>Writes a file, with its folders; its text says what it is.</summary>
+    Public Function Arquivo(caminho As String, Optional texto As String = "x") As String
+        Directory.CreateDirectory(Path.GetDirectoryName(caminho))
+        File.WriteAllText(caminho, texto)
+        Return caminho
+    End Function
+
+    ''' <summary>A script that, when run, writes a file named marca beside itself.</summary>
+    Public Function Script(caminho As String, marca As String) As String
+        Arquivo(caminho, "#!/bin/sh" & vbLf & "touch ""$(dirname ""$0"")/" & marca & """" & vbLf)
+        Process.Start("chmod", "+x """ & caminho & """").WaitForExit()
+        Return caminho
+    End Function
+
+    ''' <summary>A DLL whose FileVersion is the one given.</summary>
+    Public Function Dll(caminho As String, versao As String) As String
+        Directory.CreateDirectory(Path.GetDirectoryName(caminho))
+        Dim nome As New AssemblyName(Path.GetFileNameWithoutExtension(caminho))
+        Dim montagem As AssemblyBuilder = AppDomain.CurrentDomain.DefineDynamicAssembly(nome, AssemblyBuilderAccess.Save, Path.GetDirectoryName(caminho))
+        montagem.SetCustomAttribute(New CustomAttributeBuilder(GetType(AssemblyFileVersionAttribute).GetConstructor({GetType(String)}), {versao}))
+        montagem.DefineDynamicModule(nome.Name, Path.GetFileName(caminho))
+        montagem.DefineVersionInfoResource()
+        montagem.Save(Path.GetFileName(caminho))
+        Return caminho
+    End Function
+
+    ''' <summary>A zip of the files given (by 7z, which keeps a script runnable).</summary>
+    Public Function Zip(caminho As String, ParamArray arquivos As String()) As String
+        Directory.CreateDirectory(Path.GetDirectoryName(caminho))
+        Dim p As Process = Process.Start(New ProcessStartInfo("7z", "a -tzip """ & caminho & """ " & String.Join(" ", arquivos.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return caminho
+    End Function
+
+    ''' <summary>versao_sgc.zip listing (file, version) pairs, as the download server holds it.</summary>
+    Public Function Versoes(destino As String, ParamArray arquivoVersao As String()) As String
+        Dim xml As String = "<?xml version=""1.0""?><DATAPACKET><ROWDATA>"
+        For i As Integer = 0 To arquivoVersao.Length - 1 Step 2
+            xml &= "<ROW ARQUIVO=""" & arquivoVersao(i) & """ DESCRICAO=""App " & arquivoVersao(i) & """ VERSAOSTR=""" & arquivoVersao(i + 1) & """/>"
+        Next
+        Return Zip(Path.Combine(destino, "versao_sgc.zip"), Arquivo(Path.Combine(Pasta, "xml", "versao_sgc.xml"), xml & "</ROWDATA></DATAPACKET>"))
+    End Function
+End Module
