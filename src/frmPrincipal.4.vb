@@ -30,7 +30,7 @@ Partial Public Class frmPrincipal
         Dim ComplPOOL As String = ""
 
         If ComplSite <> SiteIIS Then
-            ComplPOOL = ComplSite.Substring(13, Len(ComplSite) - 13)
+            ComplPOOL = ComplSite.Substring(SiteIIS.Length)
         End If
         'Parte 3
         If Acao = "I" Then

@@ -145,4 +145,43 @@ Public Module Runner
         Next
         Return Zip(Path.Combine(destino, "versao_sgc.zip"), Arquivo(Path.Combine(Pasta, "xml", "versao_sgc.xml"), xml & "</ROWDATA></DATAPACKET>"))
     End Function
+
+    ''' <summary>Runs SQL on the SGC database as the program connects to it, values as parameters.</summary>
+    Public Sub Sql(comando As String, ParamArray valores As Object())
+        Using conexao As New FirebirdSql.Data.FirebirdClient.FbConnection("DataSource=localhost;Port=3050;User=SYSDBA;Password=masterkey;Database=" & Banco)
+            conexao.Open()
+            Using cmd As New FirebirdSql.Data.FirebirdClient.FbCommand(comando, conexao)
+                For i As Integer = 0 To valores.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, valores(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' An SGC installed in the program's folder, as an earlier install leaves it: the site (SiteIIS
+    ''' plus the complement given) with the pool and application of each DLL given, each DLL at
+    ''' version 1.0.0.0, files\config.ini naming the site and the SGC database, the entity in it.
+    ''' </summary>
+    Public Sub Instalado(complemento As String, ParamArray dlls As String())
+        Dim iis As New myIIS_Server()
+        iis.checkApplicationPool("Sydavia_SGC" & complemento)
+        iis.createDefaultSite("Sydavia_SGC" & complemento, "8073", Programa)
+        For Each nome As String In dlls
+            iis.checkApplicationPool("pool_sydavia_" & Path.GetFileNameWithoutExtension(nome) & complemento)
+            iis.checkApplication(Path.GetFileNameWithoutExtension(nome), Programa, "", "")
+            Dll(Path.Combine(Programa, nome), "1.0.0.0")
+        Next
+        iis.SalvaConfiguracoes()
+        Arquivo(Path.Combine(Programa, "files", "config.ini"), "[Conexao]" & vbLf & "SITEIIS=Sydavia_SGC" & complemento & vbLf & "DataBase=localhost/3050:" & Banco & vbLf)
+        Sql("DELETE FROM CAD_EMPRESA")
+        Sql("INSERT INTO CAD_EMPRESA (NOME_EMP, CNPJ_EMP) VALUES (@p0, @p1)", "Prefeitura Teste", "11.222.333/0001-44")
+    End Sub
+
+    ''' <summary>The download server strHTTP1 up, and the connection check's page served.</summary>
+    Public Function Online() As String
+        Arquivo(Path.Combine(Web, "www.google.com", "index.html"))
+        Return Path.GetDirectoryName(Arquivo(Path.Combine(Web, "ftp.updates.example", "web", "sgc", "index.html")))
+    End Function
 End Module

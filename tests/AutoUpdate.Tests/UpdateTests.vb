@@ -1,0 +1,36 @@
+Imports Microsoft.Web.Administration
+
+''' <summary>Jobs 4 (update online), 5 (update from a repository folder) and 6 (self-update).</summary>
+Public Class UpdateTests
+    ''' <summary>sgc.dll 1.1.0.0 and a new sgc_rel.dll to update; sgc_cad.dll already current.</summary>
+    Private Sub Pacotes(destino As String)
+        Versoes(destino, "sgc.dll", "1.1.0.0", "sgc_rel.dll", "1.0.0.0", "sgc_cad.dll", "1.0.0.0")
+        Zip(Path.Combine(destino, "sgc.zip"), Dll(Path.Combine(Pasta, "novo", "sgc.dll"), "1.1.0.0"))
+        Zip(Path.Combine(destino, "sgc_rel.zip"), Dll(Path.Combine(Pasta, "novo", "sgc_rel.dll"), "1.0.0.0"))
+    End Sub
+
+    Private Sub Atualizado(janela As frmPrincipal)
+        Confirma(FileVersionInfo.GetVersionInfo(Path.Combine(Programa, "sgc.dll")).FileVersion = "1.1.0.0", "sgc.dll replaced")
+        Confirma(File.Exists(Path.Combine(Programa, "sgc_rel.dll")) AndAlso File.Exists(Path.Combine(Programa, "ZIP", "config.ini")), "new DLL copied, ZIP\config.ini written")
+        Dim gerente As New ServerManager()
+        Confirma(gerente.ApplicationPools("pool_sydavia_sgc_02").State = ObjectState.Started, "the site's own pool restarted")
+        Confirma(gerente.ApplicationPools("pool_sydavia_sgc_rel_02") IsNot Nothing AndAlso gerente.Sites("Sydavia_SGC_02").Applications("/sgc_rel") IsNot Nothing, "pool and application for the new DLL")
+        Confirma(janela.tbPrin.TabPages.Contains(janela.tabPageFinaliza), "final page")
+    End Sub
+
+    <Teste>
+    Public Sub UpdateOnline_OfASiteWithComplement_DownloadsCopiesRestartsItsPoolsAndReports()
+        Instalado("_02", "sgc.dll", "sgc_cad.dll")
+        Dim iis As New myIIS_Server()
+        iis.StopApplicationPool("pool_sydavia_sgc_02")
+        Pacotes(Online())
+        Dim janela As frmPrincipal = Abrir()
+        janela.btnEtapa1.PerformClick()
+        Confirma(janela.DataGridView1.Rows.Count = 3 AndAlso janela.lblApp.Text = "2 arquivos encontrados.", "three listed, two to update: " & janela.lblApp.Text)
+        janela.btnProximoEtapa1.PerformClick()
+        Confirma(File.Exists(Path.Combine(Programa, "ZIP", "sgc_rel.zip")) AndAlso Not File.Exists(Path.Combine(Programa, "ZIP", "sgc_cad.zip")), "only the marked zips downloaded")
+        janela.btnProximoEtapa2.PerformClick()
+        Atualizado(janela)
+        Confirma(File.ReadAllText(Path.Combine(Web, "Salvar.log")).Contains("11.222.333/0001-44"), "the workstation reported")
+    End Sub
+End Class
