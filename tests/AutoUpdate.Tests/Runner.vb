@@ -10,8 +10,8 @@ End Class
 ''' <summary>
 ''' Runs every test in a fresh state: its own IIS configuration, an empty served folder, the
 ''' program's folder as the build left it. MessageBoxes are answered (Resposta, No unless a test
-''' says otherwise) and their texts kept in Mensagens; a file or folder dialog is handed to
-''' AoDialogo. Prints "N passed, N failed".
+''' says otherwise) and their texts kept in Mensagens; a file or folder dialog is answered with
+''' the path AoDialogo gives, as a user types it and clicks OK (Nothing: Cancel). Prints "N passed, N failed".
 ''' </summary>
 Public Module Runner
     Public ReadOnly Programa As String = Application.StartupPath
@@ -20,7 +20,8 @@ Public Module Runner
     Public Pasta As String
     Public Mensagens As New List(Of String)
     Public Resposta As DialogResult
-    Public AoDialogo As Func(Of CommonDialog, DialogResult)
+    Public AoDialogo As Func(Of CommonDialog, String)
+    Public AoEsperar As Action(Of Form)
     Public Servidor As StubServer
     Public Const Banco As String = "/var/lib/firebird/3.0/data/sgc.fdb"
     Private WithEvents relogio As New Timer With {.Interval = 100}
@@ -43,6 +44,7 @@ Public Module Runner
                 Mensagens.Clear()
                 Resposta = DialogResult.No
                 AoDialogo = Nothing
+                AoEsperar = Nothing
                 Try
                     teste.Invoke(Activator.CreateInstance(tipo), Nothing)
                     passaram += 1
@@ -73,9 +75,20 @@ Public Module Runner
                 Case "MessageBoxForm"
                     Mensagens.Add(CStr(aberto.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(aberto)))
                     aberto.DialogResult = Resposta
+                Case "frmEsperar"
+                    If aberto.Visible AndAlso AoEsperar IsNot Nothing Then AoEsperar(aberto)
                 Case "DialogForm"
-                    Dim dono As CommonDialog = aberto.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(aberto)
-                    aberto.DialogResult = If(AoDialogo Is Nothing, DialogResult.Cancel, AoDialogo(dono))
+                    Dim dialogo As Object = aberto.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(aberto)
+                    Dim escolha As String = If(AoDialogo Is Nothing, Nothing, AoDialogo(dialogo))
+                    If escolha Is Nothing Then
+                        aberto.DialogResult = DialogResult.Cancel
+                    ElseIf TypeOf dialogo Is FileDialog Then
+                        Interno(dialogo, "fileNameComboBox").Text = escolha
+                        GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dialogo, {Nothing, EventArgs.Empty})
+                    Else
+                        dialogo.SelectedPath = escolha
+                        dialogo.GetType().GetMethod("OnClickOKButton", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dialogo, {Nothing, EventArgs.Empty})
+                    End If
             End Select
         Next
     End Sub
@@ -88,6 +101,15 @@ Public Module Runner
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
+    End Sub
+
+    Private Function Interno(objeto As Object, campo As String) As Object
+        Return GetType(FileDialog).GetField(campo, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(objeto)
+    End Function
+
+    ''' <summary>A click on a control that has no PerformClick.</summary>
+    Public Sub Clicar(controle As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(controle, {EventArgs.Empty})
     End Sub
 
     Public Sub Confirma(condicao As Boolean, oque As String)

@@ -33,4 +33,30 @@ Public Class UpdateTests
         Atualizado(janela)
         Confirma(File.ReadAllText(Path.Combine(Web, "Salvar.log")).Contains("11.222.333/0001-44"), "the workstation reported")
     End Sub
+
+    <Teste>
+    Public Sub UpdateFromRepository_Offline_CopiesTheZipsFromTheFolder()
+        Instalado("_02", "sgc.dll", "sgc_cad.dll")
+        Dim repositorio As String = Path.Combine(Pasta, "SERVIDOR", "repo")
+        Pacotes(repositorio)
+        File.AppendAllText(Path.Combine(Programa, "files", "config.ini"), "[REPOSITORIO]" & vbLf & "Ativo=S" & vbLf & "Caminho=" & repositorio & vbLf)
+        Dim janela As frmPrincipal = Abrir()
+        janela.btnEtapa1.PerformClick()
+        janela.btnProximoEtapa1.PerformClick()
+        Confirma(Mensagens.Contains("Download concluído, clique em próximo.") AndAlso janela.lblDownloadOK.Text = "Total copiados: 2 de 2", "copied from the repository: " & janela.lblDownloadOK.Text)
+        janela.btnProximoEtapa2.PerformClick()
+        Atualizado(janela)
+    End Sub
+
+    <Teste>
+    Public Sub SelfUpdate_ANewerUpdater_IsFetchedAndStartedWhenTheProgramCloses()
+        Instalado("", "sgc.dll")
+        Dim servidor As String = Online()
+        Versoes(servidor, "sgc.dll", "1.0.0.0", "sgc_atualizador.exe", "2.0.0.0")
+        Zip(Path.Combine(servidor, "sgc_atualizador.zip"), Script(Path.Combine(Pasta, "novo", "sgc_atualizador.exe"), "atualizador_iniciado"))
+        Dim janela As frmPrincipal = Abrir()
+        janela.btnEtapa1.PerformClick()
+        Confirma(janela.IsDisposed AndAlso File.Exists(Path.Combine(Programa, "sgc_atualizador.exe")), "the updater copied and the program closed")
+        Esperar(Function() File.Exists(Path.Combine(Programa, "ZIP", "atualizador_iniciado")))
+    End Sub
 End Class
