@@ -70,8 +70,8 @@ Partial Public Class frmPrincipal
             tTimeOut.Focus()
             Exit Sub
         Else
-            ' Accepted values are 4 to 59 inclusive.
-            If (tTimeOut.Text < 4 Or tTimeOut.Text > 59) Then
+            ' Accepted values are 3 to 59 inclusive.
+            If (tTimeOut.Text < 3 Or tTimeOut.Text > 59) Then
                 MessageBox.Show("Informe um intervalo de tempo em 3 a 59 minutos.", "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 tTimeOut.Focus()
                 Exit Sub
