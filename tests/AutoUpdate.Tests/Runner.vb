@@ -32,6 +32,9 @@ Public Module Runner
         Directory.CreateDirectory(Web)
         Servidor = New StubServer(Web, 0)
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & Servidor.Porta & "/")
+        For Each padrao As String In {"files", "ZIP", "deploy", "BancoVazio", "index.html", "versao_sgc.*", "sgc*", "Firebird_*", "*_instalado"}
+            Apagar(Directory.GetFileSystemEntries(Programa, padrao))
+        Next
         Dim original As String() = Directory.GetFileSystemEntries(Programa)
         relogio.Start()
         Dim passaram As Integer = 0, falharam As Integer = 0
@@ -57,17 +60,20 @@ Public Module Runner
                 For Each aberto As Form In Application.OpenForms.Cast(Of Form).ToList()
                     aberto.Dispose()
                 Next
-                For Each criado As String In Directory.GetFileSystemEntries(Programa).Except(original)
-                    If Directory.Exists(criado) Then Directory.Delete(criado, True) Else File.Delete(criado)
-                Next
-                For Each servido As String In Directory.GetFileSystemEntries(Web)
-                    If Directory.Exists(servido) Then Directory.Delete(servido, True) Else File.Delete(servido)
-                Next
+                Apagar(Directory.GetFileSystemEntries(Programa).Except(original))
+                Apagar(Directory.GetFileSystemEntries(Web))
             Next
         Next
         Console.WriteLine(passaram & " passed, " & falharam & " failed")
         Return If(falharam = 0, 0, 1)
     End Function
+
+    ''' <summary>Deletes what a test (or a run cut short) left in the program's and the served folder.</summary>
+    Private Sub Apagar(entradas As IEnumerable(Of String))
+        For Each entrada As String In entradas
+            If Directory.Exists(entrada) Then Directory.Delete(entrada, True) Else File.Delete(entrada)
+        Next
+    End Sub
 
     Private Sub relogio_Tick(sender As Object, e As EventArgs) Handles relogio.Tick
         For Each aberto As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -205,5 +211,14 @@ Public Module Runner
     Public Function Online() As String
         Arquivo(Path.Combine(Web, "www.google.com", "index.html"))
         Return Path.GetDirectoryName(Arquivo(Path.Combine(Web, "ftp.updates.example", "web", "sgc", "index.html")))
+    End Function
+
+    ''' <summary>The configuration page as btnConfDB opens it on an installed SGC.</summary>
+    Public Function Configuracoes() As frmPrincipal
+        Instalado("")
+        Dim janela As frmPrincipal = Abrir()
+        janela.btnConfDB.PerformClick()
+        Confirma(janela.tbPrin.TabPages.Contains(janela.tabconfig) AndAlso janela.txtBase.Text = Banco AndAlso janela.txtFB.Text = "localhost/3050", "fields from files\config.ini")
+        Return janela
     End Function
 End Module
