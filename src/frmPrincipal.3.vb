@@ -70,7 +70,7 @@ Partial Public Class frmPrincipal
                 If dirRepositorio.Exists = False Then
                     MessageBox.Show("O diretório do repositório informado não é válido.", "Atenção", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     btnConfDB_Click(sender, e)
-                    pgconfdb.TabIndex = 4
+                    pgconfdb.SelectedTab = tbReplica
                     txtRepositorio.ForeColor = Drawing.Color.White
                     txtRepositorio.BackColor = Drawing.Color.Red
                     txtRepositorio.Focus()

@@ -164,7 +164,7 @@ Partial Public Class frmPrincipal
                 cn.Close()
             Catch ex As Exception
                 MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message.ToString(), "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                pgconfdb.TabIndex = 0
+                pgconfdb.SelectedTab = tbSGC
                 txtBase.Focus()
                 txtBase.ForeColor = Color.White
                 txtBase.BackColor = Color.Red

@@ -59,4 +59,14 @@ Public Class UpdateTests
         Confirma(janela.IsDisposed AndAlso File.Exists(Path.Combine(Programa, "sgc_atualizador.exe")), "the updater copied and the program closed")
         Esperar(Function() File.Exists(Path.Combine(Programa, "ZIP", "atualizador_iniciado")))
     End Sub
+
+    <Teste>
+    Public Sub UpdateFromRepository_AMissingFolder_OpensTheRepositoryPage()
+        Instalado("", "sgc.dll")
+        File.AppendAllText(Path.Combine(Programa, "files", "config.ini"), "[REPOSITORIO]" & vbLf & "Ativo=S" & vbLf & "Caminho=" & Path.Combine(Pasta, "nenhum") & vbLf)
+        Dim janela As frmPrincipal = Abrir()
+        janela.btnEtapa1.PerformClick()
+        Confirma(Mensagens.Contains("O diretório do repositório informado não é válido.") AndAlso janela.tbPrin.TabPages.Contains(janela.tabconfig), "refused, configuration opened")
+        Confirma(janela.pgconfdb.SelectedTab Is janela.tbReplica AndAlso janela.txtRepositorio.BackColor = Drawing.Color.Red, "on the repository page, the folder marked")
+    End Sub
 End Class
