@@ -361,7 +361,7 @@ Partial Public Class frmPrincipal
         Try
             Dim streamOrigem As FileStream = New FileStream(Origem, FileMode.Open, FileAccess.Read)
             Dim streamDestino As FileStream = New FileStream(Destino, FileMode.Create, FileAccess.ReadWrite)
-            Dim fLen As Long = streamOrigem.Length - 1
+            Dim fLen As Long = streamOrigem.Length
             Dim bytes(1024) As Byte
             Dim ByteR As Integer
             pb.Visible = True

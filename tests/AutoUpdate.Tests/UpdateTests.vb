@@ -24,6 +24,8 @@ Public Class UpdateTests
         Dim iis As New myIIS_Server()
         iis.StopApplicationPool("pool_sydavia_sgc_02")
         Pacotes(Online())
+        Dim configuracao As String = Path.Combine(Programa, "files", "config.ini")
+        File.AppendAllText(configuracao, ";" & New String("-"c, 1023 - New FileInfo(configuracao).Length) & vbLf)
         Dim janela As frmPrincipal = Abrir()
         janela.btnEtapa1.PerformClick()
         Confirma(janela.DataGridView1.Rows.Count = 3 AndAlso janela.lblApp.Text = "2 arquivos encontrados.", "three listed, two to update: " & janela.lblApp.Text)
@@ -31,6 +33,7 @@ Public Class UpdateTests
         Confirma(File.Exists(Path.Combine(Programa, "ZIP", "sgc_rel.zip")) AndAlso Not File.Exists(Path.Combine(Programa, "ZIP", "sgc_cad.zip")), "only the marked zips downloaded")
         janela.btnProximoEtapa2.PerformClick()
         Atualizado(janela)
+        Confirma(File.ReadAllText(Path.Combine(Programa, "ZIP", "config.ini")) = File.ReadAllText(configuracao), "files\config.ini copied whole to ZIP (1025 bytes)")
         Confirma(File.ReadAllText(Path.Combine(Web, "Salvar.log")).Contains("11.222.333/0001-44"), "the workstation reported")
     End Sub
 
