@@ -32,7 +32,7 @@ Public Module Runner
         Directory.CreateDirectory(Web)
         Servidor = New StubServer(Web, 0)
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & Servidor.Porta & "/")
-        For Each padrao As String In {"files", "ZIP", "deploy", "BancoVazio", "index.html", "versao_sgc.*", "sgc*", "Firebird_*", "*_instalado"}
+        For Each padrao As String In {"files", "ZIP", "deploy", "BancoVazio", "index.html", "versao_sgc.*", "sgc*", "Firebird_*", "runtime*", "*_instalado"}
             Apagar(Directory.GetFileSystemEntries(Programa, padrao))
         Next
         Dim original As String() = Directory.GetFileSystemEntries(Programa)

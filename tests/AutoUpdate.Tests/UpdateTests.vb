@@ -72,4 +72,27 @@ Public Class UpdateTests
         Confirma(Mensagens.Contains("O diretório do repositório informado não é válido.") AndAlso janela.tbPrin.TabPages.Contains(janela.tabconfig), "refused, configuration opened")
         Confirma(janela.pgconfdb.SelectedTab Is janela.tbReplica AndAlso janela.txtRepositorio.BackColor = Drawing.Color.Red, "on the repository page, the folder marked")
     End Sub
+
+    <Teste>
+    Public Sub UpdateOnline_AServiceComparedByItsDeployer_AndARuntime_AreDeployedAndRun()
+        Instalado("", "sgc_svc.dll")
+        Arquivo(Path.Combine(Programa, "sgc_svc.cfg"))
+        Dll(Path.Combine(Programa, "sgc_svc_srv.exe"), "1.1.0.0")
+        Dim servidor As String = Online()
+        Versoes(servidor, "sgc_svc.dll", "1.1.0.0", "runtime_2.0.exe", "2.0")
+        Zip(Path.Combine(servidor, "sgc_svc.zip"), Dll(Path.Combine(Pasta, "novo", "sgc_svc.dll"), "1.1.0.0"), Arquivo(Path.Combine(Pasta, "novo", "sgc_svc.cfg")), Dll(Path.Combine(Pasta, "novo", "sgc_svc_srv.exe"), "1.1.0.0"))
+        Zip(Path.Combine(servidor, "runtime_2.0.zip"), Script(Path.Combine(Pasta, "novo", "runtime_2.0.exe"), "runtime_instalado"))
+        Dim janela As frmPrincipal = Abrir()
+        janela.btnEtapa1.PerformClick()
+        Confirma(janela.lblApp.Text = "1 arquivos encontrados.", "the service taken as current by its deployer's version: " & janela.lblApp.Text)
+
+        File.Delete(Path.Combine(Programa, "sgc_svc_srv.exe"))
+        janela.Dispose()
+        janela = Abrir()
+        janela.btnEtapa1.PerformClick()
+        janela.btnProximoEtapa1.PerformClick()
+        janela.btnProximoEtapa2.PerformClick()
+        Confirma(FileVersionInfo.GetVersionInfo(Path.Combine(Programa, "sgc_svc.dll")).FileVersion = "1.1.0.0" AndAlso File.Exists(Path.Combine(Programa, "deploy", "sgc_svc_srv.dep")) AndAlso File.Exists(Path.Combine(Programa, "sgc_svc_srv.exe")), "service copied, its deployer in deploy\ as .dep")
+        Confirma(File.Exists(Path.Combine(Programa, "ZIP", "runtime_instalado")) AndAlso File.Exists(Path.Combine(Programa, "runtime_2.0.exe")), "runtime installer run and kept")
+    End Sub
 End Class
