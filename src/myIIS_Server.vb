@@ -50,12 +50,14 @@ Public Class myIIS_Server
 
     Public Sub checkISAPIRestriction(descricao As String, caminho As String)
         Dim restricoes As ConfigurationElementCollection = RestricoesISAPI()
-        If restricoes(caminho) IsNot Nothing Then Exit Sub
-        Dim restricao As ConfigurationElement = restricoes.CreateElement("add")
-        restricao("path") = caminho
-        restricao("allowed") = True
-        restricao("description") = descricao
-        restricoes.Add(restricao)
+        For Each restricao As ConfigurationElement In restricoes
+            If CStr(restricao("path")) = caminho Then Exit Sub
+        Next
+        Dim nova As ConfigurationElement = restricoes.CreateElement("add")
+        nova("path") = caminho
+        nova("allowed") = True
+        nova("description") = descricao
+        restricoes.Add(nova)
     End Sub
 
     Public Sub RemoveISAPIRestriction(descricao As String)

@@ -153,17 +153,15 @@ Namespace Microsoft.Web.Administration
 
         Friend ReadOnly Parent As XmlElement
         Private ReadOnly tag As String
-        Private ReadOnly key As String
 
-        Friend Sub New(parent As XmlElement, tag As String, key As String)
+        Friend Sub New(parent As XmlElement, tag As String)
             Me.Parent = parent
             Me.tag = tag
-            Me.key = key
         End Sub
 
         Friend MustOverride Function Wrap(xml As XmlElement) As T
 
-        Private Function Elements() As List(Of T)
+        Friend Function Elements() As List(Of T)
             Dim list As New List(Of T)
             For Each node As XmlNode In Parent.ChildNodes
                 If node.NodeType = XmlNodeType.Element AndAlso node.Name = tag Then list.Add(Wrap(node))
@@ -180,13 +178,6 @@ Namespace Microsoft.Web.Administration
         Default Public ReadOnly Property Item(index As Integer) As T
             Get
                 Return Elements()(index)
-            End Get
-        End Property
-
-        ''' <summary>The element whose key attribute (name or path) is the one given, or Nothing.</summary>
-        Default Public ReadOnly Property Item(keyValue As String) As T
-            Get
-                Return Elements().Find(Function(e) String.Equals(e.Xml.GetAttribute(key), keyValue, StringComparison.OrdinalIgnoreCase))
             End Get
         End Property
 
@@ -212,11 +203,29 @@ Namespace Microsoft.Web.Administration
         End Function
     End Class
 
+    ''' <summary>The sites, pools, applications and virtual directories: found by their name or path.</summary>
+    Public MustInherit Class NamedCollectionBase(Of T As ConfigurationElement)
+        Inherits ConfigurationElementCollectionBase(Of T)
+        Private ReadOnly key As String
+
+        Friend Sub New(parent As XmlElement, tag As String, key As String)
+            MyBase.New(parent, tag)
+            Me.key = key
+        End Sub
+
+        ''' <summary>The element whose name or path is the one given, or Nothing.</summary>
+        Default Public Overloads ReadOnly Property Item(keyValue As String) As T
+            Get
+                Return Elements().Find(Function(e) String.Equals(e.Xml.GetAttribute(key), keyValue, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
+    End Class
+
     Public Class ConfigurationElementCollection
         Inherits ConfigurationElementCollectionBase(Of ConfigurationElement)
 
         Friend Sub New(parent As XmlElement)
-            MyBase.New(parent, "add", "path")
+            MyBase.New(parent, "add")
         End Sub
 
         Friend Overrides Function Wrap(xml As XmlElement) As ConfigurationElement
@@ -225,7 +234,7 @@ Namespace Microsoft.Web.Administration
     End Class
 
     Public Class SiteCollection
-        Inherits ConfigurationElementCollectionBase(Of Site)
+        Inherits NamedCollectionBase(Of Site)
         Private ReadOnly manager As ServerManager
 
         Friend Sub New(manager As ServerManager, parent As XmlElement)
@@ -298,7 +307,7 @@ Namespace Microsoft.Web.Administration
     End Class
 
     Public Class ApplicationPoolCollection
-        Inherits ConfigurationElementCollectionBase(Of ApplicationPool)
+        Inherits NamedCollectionBase(Of ApplicationPool)
         Private ReadOnly manager As ServerManager
 
         Friend Sub New(manager As ServerManager, parent As XmlElement)
@@ -348,7 +357,7 @@ Namespace Microsoft.Web.Administration
     End Class
 
     Public Class ApplicationCollection
-        Inherits ConfigurationElementCollectionBase(Of Application)
+        Inherits NamedCollectionBase(Of Application)
 
         Friend Sub New(parent As XmlElement)
             MyBase.New(parent, "application", "path")
@@ -396,7 +405,7 @@ Namespace Microsoft.Web.Administration
     End Class
 
     Public Class VirtualDirectoryCollection
-        Inherits ConfigurationElementCollectionBase(Of VirtualDirectory)
+        Inherits NamedCollectionBase(Of VirtualDirectory)
 
         Friend Sub New(parent As XmlElement)
             MyBase.New(parent, "virtualDirectory", "path")

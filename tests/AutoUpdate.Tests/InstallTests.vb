@@ -23,7 +23,7 @@ Public Class InstallTests
         Dim gerente As New ServerManager()
         Confirma(gerente.Sites(site) IsNot Nothing AndAlso gerente.Sites(site).Applications("/sgc").VirtualDirectories("/").PhysicalPath = sgc, "site and application")
         Confirma(gerente.ApplicationPools(site) IsNot Nothing AndAlso gerente.Sites(site).Applications("/sgc").ApplicationPoolName = "pool_sydavia_sgc" & site.Substring(11), "pools named with the complement")
-        Confirma(gerente.GetApplicationHostConfiguration().GetSection("system.webServer/security/isapiCgiRestriction").GetCollection()(Path.Combine(sgc, "sgc.dll")) IsNot Nothing, "ISAPI restriction")
+        Confirma(gerente.GetApplicationHostConfiguration().GetSection("system.webServer/security/isapiCgiRestriction").GetCollection().Any(Function(r) CStr(r("path")) = Path.Combine(sgc, "sgc.dll")), "ISAPI restriction")
         Confirma(File.Exists(Path.Combine(sgc, "sgc.dll")) AndAlso File.ReadAllText(Path.Combine(sgc, "web.config")).Contains("sgc.dll"), "files and web.config")
         Confirma(File.Exists(Path.Combine(sgc, "ZIP", "aux_instalado")), "sgc_aux installer run")
         Confirma(janela.tbPrin.TabPages.Contains(janela.tabconfig) AndAlso janela.txtSiteIIS.Text = site, "configuration page for " & site)
