@@ -23,7 +23,6 @@ Namespace Microsoft.Web.Administration
     End Enum
 
     Public Class ServerManager
-        Implements IDisposable
 
         Friend ReadOnly Document As New XmlDocument()
         Friend ReadOnly ConfigPath As String
@@ -72,9 +71,6 @@ Namespace Microsoft.Web.Administration
             End If
             Return state
         End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-        End Sub
     End Class
 
     Public Class Configuration
@@ -289,20 +285,8 @@ Namespace Microsoft.Web.Administration
             End Get
         End Property
 
-        Public ReadOnly Property State As ObjectState
-            Get
-                Return StateOf(Xml)
-            End Get
-        End Property
-
         Public Function Start() As ObjectState
             Return manager.SetState(Me, ObjectState.Started, Function(m) m.Sites(Name))
-        End Function
-
-        ' A pool or site that was never stopped runs, as IIS starts them itself.
-        Friend Shared Function StateOf(xml As XmlElement) As ObjectState
-            If Not xml.HasAttribute("state") Then Return ObjectState.Started
-            Return [Enum].Parse(GetType(ObjectState), xml.GetAttribute("state"))
         End Function
     End Class
 
@@ -343,7 +327,9 @@ Namespace Microsoft.Web.Administration
 
         Public ReadOnly Property State As ObjectState
             Get
-                Return Site.StateOf(Xml)
+                ' A pool that was never stopped runs, as IIS starts its pools itself.
+                If Not Xml.HasAttribute("state") Then Return ObjectState.Started
+                Return [Enum].Parse(GetType(ObjectState), Xml.GetAttribute("state"))
             End Get
         End Property
 
