@@ -32,15 +32,6 @@ Public Class frmEsperar
     End Sub
 
     Private Sub tEspera_Tick(sender As Object, e As EventArgs) Handles tEspera.Tick
-        If If(Acao = "POOL", myIISx.StartApplicationPool(Pool), PodeApagar()) Then Close()
+        If If(Acao = "POOL", myIISx.StartApplicationPool(Pool), frmPrincipal.ApagarArquivo(Aplicacao)) Then Close()
     End Sub
-
-    Private Function PodeApagar() As Boolean
-        Try
-            IO.File.Delete(Aplicacao)
-            Return Not IO.File.Exists(Aplicacao)
-        Catch
-            Return False
-        End Try
-    End Function
 End Class

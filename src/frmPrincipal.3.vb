@@ -482,7 +482,7 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Function ApagarArquivo(Arquivo As String) As Boolean
+    Friend Shared Function ApagarArquivo(Arquivo As String) As Boolean
         Try
             IO.File.Delete(Arquivo)
             Return Not IO.File.Exists(Arquivo)
