@@ -9,8 +9,8 @@ End Class
 
 ''' <summary>
 ''' Runs every test in a fresh state: its own IIS configuration, an empty served folder, the
-''' program's folder as the build left it. MessageBoxes are answered (Resposta, No unless a test
-''' says otherwise) and their texts kept in Mensagens; a file or folder dialog is answered with
+''' program's folder as the build left it. MessageBoxes are answered No (Yes/No: no link test)
+''' and their texts kept in Mensagens; a file or folder dialog is answered with
 ''' the path AoDialogo gives, as a user types it and clicks OK (Nothing: Cancel). Prints "N passed, N failed".
 ''' </summary>
 Public Module Runner
@@ -19,10 +19,8 @@ Public Module Runner
     Public ReadOnly Web As String = Path.Combine(Raiz, "web")
     Public Pasta As String
     Public Mensagens As New List(Of String)
-    Public Resposta As DialogResult
     Public AoDialogo As Func(Of CommonDialog, String)
     Public AoEsperar As Action(Of Form)
-    Public Servidor As StubServer
     Public Const Banco As String = "/var/lib/firebird/3.0/data/sgc.fdb"
     Private WithEvents relogio As New Timer With {.Interval = 100}
 
@@ -30,8 +28,8 @@ Public Module Runner
     Public Function Main(args As String()) As Integer
         If Directory.Exists(Raiz) Then Directory.Delete(Raiz, True)
         Directory.CreateDirectory(Web)
-        Servidor = New StubServer(Web, 0)
-        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & Servidor.Porta & "/")
+        Dim servidor As New StubServer(Web, 0)
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & servidor.Porta & "/")
         For Each padrao As String In {"files", "ZIP", "deploy", "BancoVazio", "index.html", "versao_sgc.*", "sgc*", "Firebird_*", "runtime*", "*_instalado"}
             Apagar(Directory.GetFileSystemEntries(Programa, padrao))
         Next
@@ -45,7 +43,6 @@ Public Module Runner
                 Directory.CreateDirectory(Pasta)
                 Environment.SetEnvironmentVariable("IIS_APPLICATIONHOST_CONFIG", Path.Combine(Pasta, "iis", "applicationHost.config"))
                 Mensagens.Clear()
-                Resposta = DialogResult.No
                 AoDialogo = Nothing
                 AoEsperar = Nothing
                 Try
@@ -80,7 +77,7 @@ Public Module Runner
             Select Case aberto.GetType().Name
                 Case "MessageBoxForm"
                     Mensagens.Add(CStr(aberto.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(aberto)))
-                    aberto.DialogResult = Resposta
+                    aberto.DialogResult = DialogResult.No
                 Case "frmEsperar"
                     If aberto.Visible AndAlso AoEsperar IsNot Nothing Then AoEsperar(aberto)
                 Case "DialogForm"
