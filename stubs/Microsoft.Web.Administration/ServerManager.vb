@@ -113,22 +113,14 @@ Namespace Microsoft.Web.Administration
 
         Default Public Property Item(attributeName As String) As Object
             Get
-                Return GetAttributeValue(attributeName)
+                If Not Xml.HasAttribute(attributeName) Then Return Nothing
+                Return Xml.GetAttribute(attributeName)
             End Get
             Set(value As Object)
-                SetAttributeValue(attributeName, value)
+                If TypeOf value Is Boolean Then value = value.ToString().ToLowerInvariant()
+                Xml.SetAttribute(attributeName, Convert.ToString(value))
             End Set
         End Property
-
-        Public Function GetAttributeValue(attributeName As String) As Object
-            If Not Xml.HasAttribute(attributeName) Then Return Nothing
-            Return Xml.GetAttribute(attributeName)
-        End Function
-
-        Public Sub SetAttributeValue(attributeName As String, value As Object)
-            If TypeOf value Is Boolean Then value = value.ToString().ToLowerInvariant()
-            Xml.SetAttribute(attributeName, Convert.ToString(value))
-        End Sub
 
         Public Function GetCollection() As ConfigurationElementCollection
             Return New ConfigurationElementCollection(Xml)
@@ -367,12 +359,6 @@ Namespace Microsoft.Web.Administration
         Friend Sub New(xml As XmlElement)
             MyBase.New(xml)
         End Sub
-
-        Public ReadOnly Property Path As String
-            Get
-                Return Xml.GetAttribute("path")
-            End Get
-        End Property
 
         Public Property ApplicationPoolName As String
             Get
