@@ -8,7 +8,7 @@ Public Class TesteAttribute
 End Class
 
 ''' <summary>
-''' Runs every test in a fresh state: its own IIS configuration, an empty served folder, the
+''' Runs every test in a fresh state: its own working folder and IIS configuration, an empty served folder, the
 ''' program's folder as the build left it. MessageBoxes are answered No (Yes/No: no link test)
 ''' and their texts kept in Mensagens; a file or folder dialog is answered with
 ''' the path AoDialogo gives, as a user types it and clicks OK (Nothing: Cancel). Prints "N passed, N failed".
@@ -26,7 +26,7 @@ Public Module Runner
 
     <STAThread>
     Public Function Main(args As String()) As Integer
-        If Directory.Exists(Raiz) Then Directory.Delete(Raiz, True)
+        Process.Start("rm", "-rf " & Raiz).WaitForExit() ' Directory.Delete, mapped by MONO_IOMAP, fails on the C:\Sydavia folder Mono leaves beside C:/Sydavia
         Directory.CreateDirectory(Web)
         Dim servidor As New StubServer(Web, 0)
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & servidor.Porta & "/")
@@ -41,6 +41,7 @@ Public Module Runner
                 If args.Length > 0 AndAlso Not teste.Name.Contains(args(0)) Then Continue For
                 Pasta = Path.Combine(Raiz, tipo.Name & "." & teste.Name)
                 Directory.CreateDirectory(Pasta)
+                Environment.CurrentDirectory = Pasta
                 Environment.SetEnvironmentVariable("IIS_APPLICATIONHOST_CONFIG", Path.Combine(Pasta, "iis", "applicationHost.config"))
                 Mensagens.Clear()
                 AoDialogo = Nothing
