@@ -17,8 +17,8 @@ Public Class InstallTests
         Return janela
     End Function
 
-    Private Sub Instalado(janela As frmPrincipal, site As String, pasta As String)
-        Dim sgc As String = Path.Combine(pasta, "sgc")
+    Private Sub Instalado(janela As frmPrincipal, site As String, caminho As String)
+        Dim sgc As String = Path.Combine(caminho, "sgc")
         Dim gerente As New ServerManager()
         Confirma(gerente.Sites(site) IsNot Nothing AndAlso gerente.Sites(site).Applications("/sgc").VirtualDirectories("/").PhysicalPath = sgc, "site and application")
         Confirma(gerente.ApplicationPools(site) IsNot Nothing AndAlso gerente.Sites(site).Applications("/sgc").ApplicationPoolName = "pool_sydavia_sgc" & site.Substring(11), "pools named with the complement")
@@ -43,8 +43,9 @@ Public Class InstallTests
         Dim partes As String() = Pacotes(Path.Combine(Pasta, "partes"))
         Dim invalido As String = Zip(Path.Combine(Pasta, "invalido.zip"), partes(1))
         Dim pacote As String = Zip(Path.Combine(Pasta, "pacote.zip"), partes)
+        Dim caminho As String = Path.Combine(Pasta, "Sydavia")
         Dim janela As frmPrincipal = Etapa1("")
-        janela.txtCamInst.Text = Path.Combine(Pasta, "Sydavia") ' a Linux folder: Mono's File.Exists maps no C:\ path, so sgc_aux runs only here
+        janela.txtCamInst.Text = caminho ' a Linux folder: Mono's File.Exists maps no C:\ path, so sgc_aux runs only here
         Confirma(Mensagens(0).StartsWith("A instalação somente poderá ser feita pelo pacote"), "offline: only from a package")
         AoDialogo = Function(dialogo) invalido
         janela.btnPacote.PerformClick()
@@ -53,7 +54,7 @@ Public Class InstallTests
         AoDialogo = Function(dialogo) pacote
         janela.btnPacote.PerformClick()
         janela.btnProximoEtapa1.PerformClick()
-        Instalado(janela, "Sydavia_SGC", Path.Combine(Pasta, "Sydavia"))
-        Confirma(File.Exists(Path.Combine(Pasta, "Sydavia", "sgc", "ZIP", "aux_instalado")), "sgc_aux installer run")
+        Instalado(janela, "Sydavia_SGC", caminho)
+        Confirma(File.Exists(Path.Combine(caminho, "sgc", "ZIP", "aux_instalado")), "sgc_aux installer run")
     End Sub
 End Class

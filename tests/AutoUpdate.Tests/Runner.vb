@@ -26,7 +26,7 @@ Public Module Runner
 
     <STAThread>
     Public Function Main(args As String()) As Integer
-        Process.Start("rm", "-rf " & Raiz).WaitForExit() ' Directory.Delete, mapped by MONO_IOMAP, fails on the C:\Sydavia folder Mono leaves beside C:/Sydavia
+        Process.Start("rm", "-rf """ & Raiz & """").WaitForExit() ' Directory.Delete, mapped by MONO_IOMAP, fails on the C:\Sydavia folder Mono leaves beside C:/Sydavia
         Directory.CreateDirectory(Web)
         Dim servidor As New StubServer(Web, 0)
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & servidor.Porta & "/")
