@@ -48,7 +48,7 @@ Partial Public Class frmPrincipal
             Exit Sub
         End If
 
-        If txtFB.Text.Trim = "" Then
+        If txtFB.Text.Trim = "" Or Not txtFB.Text.Contains("/") Then
             MessageBox.Show("A porta do firebird deve ser informada, porta padrão (localhost/3050).", "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
             txtFB.Focus()
             Exit Sub

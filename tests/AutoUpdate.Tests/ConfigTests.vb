@@ -50,13 +50,17 @@ Public Class ConfigTests
     End Sub
 
     <Teste>
-    Public Sub Configuration_Refuses_NoDatabasePath_ATimeoutPast59_ARepositoryOffTheNetwork()
+    Public Sub Configuration_Refuses_NoDatabasePath_AServerWithoutPort_ATimeoutPast59_ARepositoryOffTheNetwork()
         Dim janela As frmPrincipal = Configuracoes()
         Dim antes As String = File.ReadAllText(Path.Combine(Programa, "files", "config.ini"))
         janela.txtBase.Text = ""
         janela.btnProxInst.PerformClick()
         Confirma(Mensagens.Last() = "O caminho da base de dados deve ser informado.", "empty database path refused")
         janela.txtBase.Text = Banco
+        janela.txtFB.Text = "localhost"
+        janela.btnProxInst.PerformClick()
+        Confirma(Mensagens.Last() = "A porta do firebird deve ser informada, porta padrão (localhost/3050).", "a server without its port refused")
+        janela.txtFB.Text = "localhost/3050"
         janela.tTimeOut.Text = "60"
         janela.btnProxInst.PerformClick()
         Confirma(Mensagens.Last() = "Informe um intervalo de tempo em 3 a 59 minutos.", "timeout of 60 refused")
