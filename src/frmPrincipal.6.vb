@@ -217,9 +217,10 @@ Partial Public Class frmPrincipal
             NomeBanco = NomeBanco.Replace("\", "/")
         End If
 
-        ' ajusta scrip com set term
+        ' ajusta scrip com set term: the SET TERM lines, the ^ terminators and COMMITs go, in any case;
+        ' quoted literals are kept as written.
         If consulta.ToUpper.Contains("SET TERM") Then
-            consulta = consulta.ToUpper().Replace("SET TERM ^ ;", "").Replace("SET TERM ^;", "").Replace("SET TERM^;", "").Replace("SET TERM ; ^", "").Replace("SET TERM; ^", "").Replace("SET TERM;^", "").Replace("^", "").Replace("COMMIT;", "").Replace("COMMIT WORK;", "")
+            consulta = System.Text.RegularExpressions.Regex.Replace(consulta, "'[^']*'|SET TERM ?\^ ?;|SET TERM ?; ?\^|\^|COMMIT( WORK)?;", Function(m) If(m.Value.StartsWith("'"), m.Value, ""), System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             consulta = consulta.Trim()
         End If
 

@@ -1,6 +1,6 @@
 Imports Microsoft.Web.Administration
 
-''' <summary>The rules that myIIS_Server and IniFile carry for the jobs.</summary>
+''' <summary>The rules that myIIS_Server and IniFile carry for the jobs, and ExecSQL's handling of a script.</summary>
 Public Class RulesTests
     <Teste>
     Public Sub IIS_WhatIsSaved_IsFoundByTheNextRun_WhatIsRemoved_IsGone()
@@ -58,5 +58,17 @@ Public Class RulesTests
         lido.SetKeyValue("Antiga", "Chave", "1")
         lido.Load(arquivo, True)
         Confirma(lido.GetKeyValue("Antiga", "Chave") = "1" AndAlso lido.GetKeyValue("Conexao", "TIMEOUT") = "30", "with merge, both")
+    End Sub
+
+    <Teste>
+    Public Sub ExecSQL_ASetTermScript_RunsWithItsLiteralsAsWritten()
+        Dim janela As frmPrincipal = Configuracoes()
+        Sql("DELETE FROM CAD_EMPRESA")
+        Dim erro As String = janela.ExecSQL("set term ^ ;" & vbLf & "EXECUTE BLOCK AS BEGIN INSERT INTO CAD_EMPRESA (NOME_EMP, CNPJ_EMP) VALUES ('Prefeitura de Teste', 'a^b'); END^" & vbLf & "set term ; ^")
+        Using conexao As New FirebirdSql.Data.FirebirdClient.FbConnection("DataSource=localhost;Port=3050;User=SYSDBA;Password=masterkey;Database=" & Banco)
+            conexao.Open()
+            Dim gravado As Object = New FirebirdSql.Data.FirebirdClient.FbCommand("SELECT NOME_EMP || CNPJ_EMP FROM CAD_EMPRESA", conexao).ExecuteScalar()
+            Confirma(erro = "" AndAlso CStr(gravado) = "Prefeitura de Testea^b", "the script ran, its literals as written: " & erro & CStr(gravado))
+        End Using
     End Sub
 End Class
