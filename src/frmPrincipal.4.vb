@@ -320,6 +320,7 @@ Partial Public Class frmPrincipal
         End If
 
         If retorno Then                                   'certifica que tenha internet e que tenha um arquivo para o "DownloadFile" funcionar
+            If Link = "" Then Link = "http://www.google.com"   'o ping respondeu antes da quarta tentativa
             Try
                 My.Computer.Network.DownloadFile(Path.Combine(Link, "index.html"), Nome, "", "", True, 1000, True)
                 Internet = True
