@@ -637,7 +637,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub btnCamInst_Click(sender As Object, e As EventArgs) Handles btnCamInst.Click
-        btnBD.Image = My.Resources.pasta
+        btnCamInst.Image = My.Resources.pasta
         caminho.Description = "Selecione a pasta de instalação."
         If caminho.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtCamInst.Text = caminho.SelectedPath
