@@ -400,6 +400,7 @@ Partial Public Class frmPrincipal
                 MessageBox.Show("Download concluído, clique em próximo.")
 
             Catch ex As Exception
+                btnDownload.Enabled = True
                 btnProximoEtapa2.Enabled = False
                 btnVoltarEtapa2.Enabled = True
                 MessageBox.Show(ex.Message, " Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
