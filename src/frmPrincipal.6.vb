@@ -313,7 +313,7 @@ Partial Public Class frmPrincipal
         Me.caminho.ShowNewFolderButton = False
         Me.caminho.[GetType]().GetField("rootFolder", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance).SetValue(Me.caminho, CType(18, Environment.SpecialFolder))
         Select Case Me.caminho.ShowDialog()
-            Case Is <> Windows.Forms.DialogResult.None
+            Case Windows.Forms.DialogResult.OK
                 txtRepositorio.Text = caminho.SelectedPath
         End Select
     End Sub
@@ -357,7 +357,7 @@ Partial Public Class frmPrincipal
         btnSIP.Image = My.Resources.pasta
         arquivo.Title = "Selecione a base de dados local (sip.fdb)"
         Select Case arquivo.ShowDialog
-            Case Is <> Windows.Forms.DialogResult.None
+            Case Windows.Forms.DialogResult.OK
                 txtCamSIP.Text = arquivo.FileName
         End Select
     End Sub
@@ -367,7 +367,7 @@ Partial Public Class frmPrincipal
         caminho.Description = "Selecione a pasta do banco de dados do SCPI"
         caminho.SelectedPath = "c:\sydavia\"
         Select Case caminho.ShowDialog
-            Case Is <> Windows.Forms.DialogResult.None
+            Case Windows.Forms.DialogResult.OK
                 txtCamSCPI.Text = caminho.SelectedPath
         End Select
     End Sub
@@ -411,6 +411,7 @@ Partial Public Class frmPrincipal
 
             dr.Close()
             cmd.Dispose()
+            cn.Dispose()
         Catch ex As Exception
             Entidade = ""
             CNPJ = ""
