@@ -261,8 +261,8 @@ Partial Public Class frmPrincipal
             ' "Ativo".
             chkRepositorio.Checked = txtRepositorio.Text.Trim <> ""
             ' This is a literal match for two backslashes, so only a network (UNC) path is
-            ' accepted.
-            If txtRepositorio.Text.Trim.Contains("\\") = False Then
+            ' accepted; an unchecked repository needs none.
+            If chkRepositorio.Checked AndAlso txtRepositorio.Text.Trim.Contains("\\") = False Then
                 Me.Cursor = Cursors.Default
                 MessageBox.Show("O diretório do repositório deve ser um diretório de rede.", "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 pgconfdb.SelectedTab = tbReplica
