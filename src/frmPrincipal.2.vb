@@ -210,6 +210,9 @@ Partial Public Class frmPrincipal
                         lValidaPacote.Text = "Aguarde validando pacote...."
                         ' Repaints the label before the unzip blocks the UI thread.
                         Me.Update()
+                        ' What an earlier package or download left in ZIP must not pass for this package's.
+                        ApagarArquivo(System.IO.Path.Combine(diri3.FullName, "sgc.zip"))
+                        ApagarArquivo(System.IO.Path.Combine(diri3.FullName, "versao_sgc.zip"))
                         UnZip(txtPacote.Text, diri3.FullName, False)
                         ' A valid package must contain both sgc.zip and versao_sgc.zip at its top
                         ' level.
