@@ -360,23 +360,23 @@ Partial Public Class frmPrincipal
 
     Private Sub CopyFileWithProgress(Origem As String, Destino As String)
         Try
-            Dim streamOrigem As FileStream = New FileStream(Origem, FileMode.Open, FileAccess.Read)
-            Dim streamDestino As FileStream = New FileStream(Destino, FileMode.Create, FileAccess.ReadWrite)
-            Dim fLen As Long = streamOrigem.Length
-            Dim bytes(1024) As Byte
-            Dim ByteR As Integer
-            pb.Visible = True
-            pb.Minimum = 0
-            pb.Maximum = 100
-            pb.Value = 0
-            While streamOrigem.Position < fLen
-                ByteR = streamOrigem.Read(bytes, 0, 1024)
-                streamDestino.Write(bytes, 0, ByteR)
-                pb.Value = Math.Min(100, CInt((streamOrigem.Position / fLen) * 100))
-            End While
-            streamDestino.Flush()
-            streamDestino.Close()
-            streamOrigem.Close()
+            Using streamOrigem As FileStream = New FileStream(Origem, FileMode.Open, FileAccess.Read), streamDestino As FileStream = New FileStream(Destino, FileMode.Create, FileAccess.ReadWrite)
+                Dim fLen As Long = streamOrigem.Length
+                Dim bytes(1024) As Byte
+                Dim ByteR As Integer
+                pb.Visible = True
+                pb.Minimum = 0
+                pb.Maximum = 100
+                pb.Value = 0
+                While streamOrigem.Position < fLen
+                    ByteR = streamOrigem.Read(bytes, 0, 1024)
+                    streamDestino.Write(bytes, 0, ByteR)
+                    pb.Value = Math.Min(100, CInt((streamOrigem.Position / fLen) * 100))
+                End While
+                streamDestino.Flush()
+                streamDestino.Close()
+                streamOrigem.Close()
+            End Using
             pb.Visible = False
         Catch ex As Exception
             pb.Visible = False
@@ -396,6 +396,7 @@ Partial Public Class frmPrincipal
                 Exit For
             End If
         Next
+        sm.Dispose()
         Return retorno
     End Function
 

@@ -23,6 +23,7 @@ Namespace Microsoft.Web.Administration
     End Enum
 
     Public Class ServerManager
+        Implements IDisposable
 
         Friend ReadOnly Document As New XmlDocument()
         Friend ReadOnly ConfigPath As String
@@ -71,6 +72,10 @@ Namespace Microsoft.Web.Administration
             End If
             Return state
         End Function
+
+        ' The file is read whole when the manager is made: nothing stays open to release.
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class Configuration
