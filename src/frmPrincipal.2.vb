@@ -421,59 +421,60 @@ Partial Public Class frmPrincipal
     ''' contents of dados are discarded first.
     ''' </summary>
     Private Sub CarregaXML(ArquivoXML As String)
-        Dim xml As New XmlTextReader(ArquivoXML)
-        ' Without a resolver, external resources referenced by the file (DTDs, entities) are not
-        ' fetched while reading.
-        xml.XmlResolver = Nothing
+        Using xml As New XmlTextReader(ArquivoXML)
+            ' Without a resolver, external resources referenced by the file (DTDs, entities) are not
+            ' fetched while reading.
+            xml.XmlResolver = Nothing
 
-        Dim primeiro As Boolean = False
-        Dim segundo As Boolean = False
+            Dim primeiro As Boolean = False
+            Dim segundo As Boolean = False
 
-        dados.Reset()
+            dados.Reset()
 
-        While (xml.Read())
-            ' Nothing is collected until a node named ROWDATA has been seen; once found, it stays
-            ' on for the rest of the file.
-            If Not primeiro Then
-                primeiro = xml.Name = "ROWDATA"
-            End If
+            While (xml.Read())
+                ' Nothing is collected until a node named ROWDATA has been seen; once found, it stays
+                ' on for the rest of the file.
+                If Not primeiro Then
+                    primeiro = xml.Name = "ROWDATA"
+                End If
 
-            If primeiro Then
-                Select Case xml.NodeType
-                    Case XmlNodeType.Element
-                        If xml.HasAttributes Then
-                            While xml.MoveToNextAttribute()
-                                ' Within one element, ARQUIVO must come before the other
-                                ' attributes. Attributes read before it are added to the previous
-                                ' table.
-                                If Not xml.Name = "RowState" Then
-                                    If xml.Name = "ARQUIVO" Then
-                                        ' A table is added to dados only when the next ARQUIVO
-                                        ' starts, so the last one has to be added after the loop.
-                                        If segundo Then
-                                            dados.Tables.Add(tabela)
+                If primeiro Then
+                    Select Case xml.NodeType
+                        Case XmlNodeType.Element
+                            If xml.HasAttributes Then
+                                While xml.MoveToNextAttribute()
+                                    ' Within one element, ARQUIVO must come before the other
+                                    ' attributes. Attributes read before it are added to the previous
+                                    ' table.
+                                    If Not xml.Name = "RowState" Then
+                                        If xml.Name = "ARQUIVO" Then
+                                            ' A table is added to dados only when the next ARQUIVO
+                                            ' starts, so the last one has to be added after the loop.
+                                            If segundo Then
+                                                dados.Tables.Add(tabela)
+                                            End If
+                                            tabela = New DataTable(xml.Value)
+
+                                            tabela.Columns.Add("CAMPO", GetType(String))
+                                            tabela.Columns.Add("CONTEUDO", GetType(String))
+
+                                            If Not segundo Then
+                                                segundo = True
+                                            End If
+                                        Else
+
+                                            tabela.Rows.Add(xml.Name, xml.Value)
+
                                         End If
-                                        tabela = New DataTable(xml.Value)
-
-                                        tabela.Columns.Add("CAMPO", GetType(String))
-                                        tabela.Columns.Add("CONTEUDO", GetType(String))
-
-                                        If Not segundo Then
-                                            segundo = True
-                                        End If
-                                    Else
-
-                                        tabela.Rows.Add(xml.Name, xml.Value)
-
                                     End If
-                                End If
-                            End While
-                        End If
-                End Select
+                                End While
+                            End If
+                    End Select
 
-            End If
-        End While
-        xml.Close()
+                End If
+            End While
+            xml.Close()
+        End Using
 
         ' Adds the table still open when the file ends, which no later ARQUIVO would have added.
         dados.Tables.Add(tabela)
