@@ -155,7 +155,7 @@ Partial Public Class frmPrincipal
                             Me.Update()
 
                             myIIS.checkDefaultSite(txtSiteIIS.Text)
-                            myIIS.RemoveApp((System.IO.Path.GetFileNameWithoutExtension(Arquivo)))
+                            myIIS.RemoveApp(System.IO.Path.GetFileNameWithoutExtension(Arquivo))
                             myIIS.RemovePool(RetornaPoolPadrao(Arquivo) & ComplPOOL)
                             myIIS.RemoveISAPIRestriction(Arquivo & ComplPOOL)
 
@@ -164,7 +164,7 @@ Partial Public Class frmPrincipal
                             myIIS.checkApplicationPool(RetornaPoolPadrao(Arquivo) & ComplPOOL)
                             myIIS.StopApplicationPool(RetornaPoolPadrao(Arquivo) & ComplPOOL)
                             myIIS.checkISAPIRestriction(Arquivo & ComplPOOL, System.IO.Path.Combine(InstDir, Arquivo))
-                            myIIS.checkNewApp((System.IO.Path.GetFileNameWithoutExtension(Arquivo)), InstDir)
+                            myIIS.checkNewApp(System.IO.Path.GetFileNameWithoutExtension(Arquivo), InstDir)
 
                             myIIS.SalvaConfiguracoes()
                         End If

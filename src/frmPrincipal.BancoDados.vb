@@ -106,7 +106,7 @@ Partial Public Class frmPrincipal
                 cn.Close()
                 Return COD
             Catch ex As Exception
-                MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message.ToString(), "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message, "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 pgconfdb.TabIndex = 0
                 txtBase.Focus()
                 txtBase.ForeColor = Color.White
@@ -163,7 +163,7 @@ Partial Public Class frmPrincipal
 
                 cn.Close()
             Catch ex As Exception
-                MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message.ToString(), "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message, "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 pgconfdb.SelectedTab = tbSGC
                 txtBase.Focus()
                 txtBase.ForeColor = Color.White
@@ -239,7 +239,7 @@ Partial Public Class frmPrincipal
             cn.Open()
             trRecord = cn.BeginTransaction()
 
-            cmd.CommandText = consulta.ToString()
+            cmd.CommandText = consulta
             cmd.CommandType = CommandType.Text
             cmd.Connection = cn
 
@@ -342,8 +342,7 @@ Partial Public Class frmPrincipal
     End Sub
 
     Public Function UnZipDataset(data As Byte()) As DataSet
-        Dim buffer As Byte() = data
-        Dim ms As New IO.MemoryStream(buffer)
+        Dim ms As New IO.MemoryStream(data)
         Dim zip As New IO.Compression.GZipStream(ms, IO.Compression.CompressionMode.Decompress)
         Dim ds As New DataSet
         ds.ReadXml(zip, XmlReadMode.ReadSchema)
@@ -448,7 +447,7 @@ Partial Public Class frmPrincipal
             tabWS.Columns.Add("SERIALHD", GetType(String))
 
             Dim infoCliente As ClientInfo = New ClientInfo()
-            tabWS.Rows.Add(CNPJ.ToString(), Entidade.ToString(), infoCliente.IPAddress.ToString(), "1", Environment.UserName.ToString(), Environment.UserDomainName.ToString(), infoCliente.ComputerName.ToString(), infoCliente.Manufacturer.ToString(), infoCliente.Model.ToString(), infoCliente.OsName.ToString().Replace("\\", "\\\\"), infoCliente.WindowsDirectory.ToString().Replace("\\", "\\\\"), infoCliente.OSVersion.ToString(), infoCliente.SystemType.ToString(), Environment.ProcessorCount.ToString(), infoCliente.TotalPhysicalMemory.ToString(), UltimoTD.ToString(), "SGC", infoCliente.SerialHD.ToString())
+            tabWS.Rows.Add(CNPJ, Entidade, infoCliente.IPAddress, "1", Environment.UserName, Environment.UserDomainName, infoCliente.ComputerName, infoCliente.Manufacturer, infoCliente.Model, infoCliente.OsName.Replace("\\", "\\\\"), infoCliente.WindowsDirectory.Replace("\\", "\\\\"), infoCliente.OSVersion, infoCliente.SystemType, Environment.ProcessorCount.ToString(), infoCliente.TotalPhysicalMemory.ToString(), UltimoTD.ToString(), "SGC", infoCliente.SerialHD)
             Dim ws As New wsControle.Service1
 
             Try

@@ -115,7 +115,7 @@ Partial Public Class frmPrincipal
             dbGDB.Close()
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message.ToString, "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message, "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
             pgconfdb.SelectedTab = tbSGC
             txtBase.Focus()
             txtBase.ForeColor = Color.White
@@ -180,7 +180,7 @@ Partial Public Class frmPrincipal
                 dbGDB.Close()
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
-                MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message.ToString, "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message, "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 pgconfdb.SelectedTab = tbIntegra
                 pgPartes.SelectedTab = tb1
                 txtCamSCPI.Focus()
@@ -241,7 +241,7 @@ Partial Public Class frmPrincipal
                 dbGDB.Close()
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
-                MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message.ToString, "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Não foi possivél conectar na base de dados. ERRO:" & ex.Message, "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 pgconfdb.SelectedTab = tbIntegra
                 pgPartes.SelectedTab = tb1
                 txtCamSIP.Focus()
@@ -294,21 +294,21 @@ Partial Public Class frmPrincipal
         INI.SetKeyValue("Conexao", "Banco", cbBanco.Text.Trim)
 
         If Acao = "I" Then
-            INI.SetKeyValue("Conexao", "PORTAIIS", CType(txtPortaInst.Text.Trim, String))
+            INI.SetKeyValue("Conexao", "PORTAIIS", txtPortaInst.Text.Trim)
             ' The site name gets "_" plus the complement only when a complement is given. For
             ' example, "sgc" and "x" give "sgc_x".
-            INI.SetKeyValue("Conexao", "SITEIIS", CType(CType(txtSite.Text.Trim, String) + IIf(txtSiteComp.Text.Trim <> "", "_" + CType(txtSiteComp.Text.Trim, String), ""), String))
+            INI.SetKeyValue("Conexao", "SITEIIS", CType(txtSite.Text.Trim + IIf(txtSiteComp.Text.Trim <> "", "_" + txtSiteComp.Text.Trim, ""), String))
         Else
             ' When editing, blank IIS fields fall back to the current PortaIIS and SiteIIS values.
             If txtPortaIIS.Text.Trim = "" Then
-                INI.SetKeyValue("Conexao", "PORTAIIS", CType(PortaIIS, String))
+                INI.SetKeyValue("Conexao", "PORTAIIS", PortaIIS)
             Else
-                INI.SetKeyValue("Conexao", "PORTAIIS", CType(txtPortaIIS.Text.Trim, String))
+                INI.SetKeyValue("Conexao", "PORTAIIS", txtPortaIIS.Text.Trim)
             End If
             If txtSite.Text.Trim = "" Then
-                INI.SetKeyValue("Conexao", "SITEIIS", CType(SiteIIS, String))
+                INI.SetKeyValue("Conexao", "SITEIIS", SiteIIS)
             Else
-                INI.SetKeyValue("Conexao", "SITEIIS", CType(CType(txtSite.Text.Trim, String) + IIf(txtSiteComp.Text.Trim <> "", "_" + CType(txtSiteComp.Text.Trim, String), ""), String))
+                INI.SetKeyValue("Conexao", "SITEIIS", CType(txtSite.Text.Trim + IIf(txtSiteComp.Text.Trim <> "", "_" + txtSiteComp.Text.Trim, ""), String))
             End If
 
         End If
@@ -321,29 +321,29 @@ Partial Public Class frmPrincipal
 
         ' Stored as "host/port:path", for example "localhost/3050:C:\Dados\sgc.FDB". CarregaINI
         ' splits at the first ":", so the host/port part must not contain a colon.
-        INI.SetKeyValue("Conexao", "DataBase", CType(txtFB.Text.Trim + ":" + txtBase.Text.Trim, String))
-        INI.SetKeyValue("Conexao", "TIMEOUT", CType(tTimeOut.Text, String))
-        INI.SetKeyValue("Conexao", "DLL", CType(txtDLL.Text.Trim, String))
+        INI.SetKeyValue("Conexao", "DataBase", txtFB.Text.Trim + ":" + txtBase.Text.Trim)
+        INI.SetKeyValue("Conexao", "TIMEOUT", tTimeOut.Text)
+        INI.SetKeyValue("Conexao", "DLL", txtDLL.Text.Trim)
         INI.SetKeyValue("Conexao", "Remoto", CType(IIf(chkRemoto.Checked = True, "S", "N"), String))
 
-        INI.SetKeyValue("ConSCPI", "SO_Servidor", CType("Windows", String))
-        INI.SetKeyValue("ConSCPI", "Servidor", CType(txtIPSCPI.Text.Trim, String))
-        INI.SetKeyValue("ConSCPI", "PORTACON", CType(txtPortaSCPI.Text.Trim, String))
-        INI.SetKeyValue("ConSCPI", "Ano", CType(txtAnoSCPI.Text.Trim, String))
-        INI.SetKeyValue("ConSCPI", "Caminho_Base_Dados", CType(txtCamSCPI.Text.Trim, String))
+        INI.SetKeyValue("ConSCPI", "SO_Servidor", "Windows")
+        INI.SetKeyValue("ConSCPI", "Servidor", txtIPSCPI.Text.Trim)
+        INI.SetKeyValue("ConSCPI", "PORTACON", txtPortaSCPI.Text.Trim)
+        INI.SetKeyValue("ConSCPI", "Ano", txtAnoSCPI.Text.Trim)
+        INI.SetKeyValue("ConSCPI", "Caminho_Base_Dados", txtCamSCPI.Text.Trim)
 
-        INI.SetKeyValue("ConSIP", "SO_Servidor", CType("Windows", String))
-        INI.SetKeyValue("ConSIP", "Servidor", CType(txtIPSIP.Text.Trim, String))
-        INI.SetKeyValue("ConSIP", "PORTACON", CType(txtPortaSIP.Text.Trim, String))
-        INI.SetKeyValue("ConSIP", "Caminho_Base_Dados", CType(txtCamSIP.Text.Trim, String))
+        INI.SetKeyValue("ConSIP", "SO_Servidor", "Windows")
+        INI.SetKeyValue("ConSIP", "Servidor", txtIPSIP.Text.Trim)
+        INI.SetKeyValue("ConSIP", "PORTACON", txtPortaSIP.Text.Trim)
+        INI.SetKeyValue("ConSIP", "Caminho_Base_Dados", txtCamSIP.Text.Trim)
 
         INI.SetKeyValue("REPOSITORIO", "Ativo", CType(IIf(chkRepositorio.Checked = True, "S", "N"), String))
-        INI.SetKeyValue("REPOSITORIO", "Caminho", CType(txtRepositorio.Text.Trim, String))
+        INI.SetKeyValue("REPOSITORIO", "Caminho", txtRepositorio.Text.Trim)
 
 
         ' The old file is deleted first, so the file is rebuilt from only the keys set above.
-        If File.Exists(Path.Combine(Dir.FullName.ToString, "config.ini")) Then File.Delete(Path.Combine(Dir.FullName.ToString, "config.ini"))
-        INI.Save(Path.Combine(Dir.FullName.ToString, "config.ini"))
+        If File.Exists(Path.Combine(Dir.FullName, "config.ini")) Then File.Delete(Path.Combine(Dir.FullName, "config.ini"))
+        INI.Save(Path.Combine(Dir.FullName, "config.ini"))
 
         INI = Nothing
 
@@ -455,9 +455,9 @@ Partial Public Class frmPrincipal
                 Dir.Create()
             End If
 
-            If Not File.Exists(Path.Combine(Dir.FullName.ToString, "config.ini")) Then
-                txtPortaIIS.Text = CType(PortaIIS, String)
-                txtSiteIIS.Text = CType(SiteIIS, String)
+            If Not File.Exists(Path.Combine(Dir.FullName, "config.ini")) Then
+                txtPortaIIS.Text = PortaIIS
+                txtSiteIIS.Text = SiteIIS
 
                 txtFB.Text = "localhost/3050"
                 txtBase.Text = "C:\Sydavia\sgc\Banco\sgc.FDB"
@@ -479,19 +479,19 @@ Partial Public Class frmPrincipal
                 Dim indice As Integer
                 INI = New IniFile
 
-                INI.Load(Path.Combine(Dir.FullName.ToString, "config.ini"), False)
+                INI.Load(Path.Combine(Dir.FullName, "config.ini"), False)
 
-                txtPortaIIS.Text = CType(INI.GetKeyValue("Conexao", "PORTAIIS"), String)
+                txtPortaIIS.Text = INI.GetKeyValue("Conexao", "PORTAIIS")
                 If txtPortaIIS.Text.Trim = "" Then
-                    txtPortaIIS.Text = CType(PortaIIS, String)
+                    txtPortaIIS.Text = PortaIIS
                 End If
 
-                txtSiteIIS.Text = CType(INI.GetKeyValue("Conexao", "SITEIIS"), String)
+                txtSiteIIS.Text = INI.GetKeyValue("Conexao", "SITEIIS")
                 If txtSiteIIS.Text.Trim = "" Then
-                    txtSiteIIS.Text = CType(SiteIIS, String)
+                    txtSiteIIS.Text = SiteIIS
                 End If
 
-                DBGDB = CType(INI.GetKeyValue("Conexao", "DataBase"), String)
+                DBGDB = INI.GetKeyValue("Conexao", "DataBase")
                 ' Splits the value written as "host/port:path" at the first colon. Drive letter
                 ' colons in the path therefore stay in txtBase.
                 indice = DBGDB.IndexOf(":")
@@ -499,25 +499,25 @@ Partial Public Class frmPrincipal
                 txtFB.Text = DBGDB.Substring(0, indice)
                 txtBase.Text = DBGDB.Substring(indice + 1, DBGDB.Length - (indice + 1))
 
-                tTimeOut.Text = CType(INI.GetKeyValue("Conexao", "TIMEOUT"), String)
+                tTimeOut.Text = INI.GetKeyValue("Conexao", "TIMEOUT")
                 If tTimeOut.Text.Trim = "" Then tTimeOut.Text = "30"
 
-                txtDLL.Text = CType(INI.GetKeyValue("Conexao", "DLL"), String)
+                txtDLL.Text = INI.GetKeyValue("Conexao", "DLL")
 
                 ' Any value other than "S", including a missing key, leaves the option unchecked.
                 chkRemoto.Checked = (INI.GetKeyValue("Conexao", "Remoto") = "S")
 
-                txtIPSCPI.Text = CType(INI.GetKeyValue("ConSCPI", "Servidor"), String)
-                txtPortaSCPI.Text = CType(INI.GetKeyValue("ConSCPI", "PORTACON"), String)
-                txtAnoSCPI.Text = CType(INI.GetKeyValue("ConSCPI", "Ano"), String)
-                txtCamSCPI.Text = CType(INI.GetKeyValue("ConSCPI", "Caminho_Base_Dados"), String)
+                txtIPSCPI.Text = INI.GetKeyValue("ConSCPI", "Servidor")
+                txtPortaSCPI.Text = INI.GetKeyValue("ConSCPI", "PORTACON")
+                txtAnoSCPI.Text = INI.GetKeyValue("ConSCPI", "Ano")
+                txtCamSCPI.Text = INI.GetKeyValue("ConSCPI", "Caminho_Base_Dados")
 
-                txtIPSIP.Text = CType(INI.GetKeyValue("ConSIP", "Servidor"), String)
-                txtPortaSIP.Text = CType(INI.GetKeyValue("ConSIP", "PORTACON"), String)
-                txtCamSIP.Text = CType(INI.GetKeyValue("ConSIP", "Caminho_Base_Dados"), String)
+                txtIPSIP.Text = INI.GetKeyValue("ConSIP", "Servidor")
+                txtPortaSIP.Text = INI.GetKeyValue("ConSIP", "PORTACON")
+                txtCamSIP.Text = INI.GetKeyValue("ConSIP", "Caminho_Base_Dados")
 
                 chkRepositorio.Checked = (INI.GetKeyValue("REPOSITORIO", "Ativo") = "S")
-                txtRepositorio.Text = CType(INI.GetKeyValue("REPOSITORIO", "Caminho"), String)
+                txtRepositorio.Text = INI.GetKeyValue("REPOSITORIO", "Caminho")
 
                 INI = Nothing
             End If
@@ -541,26 +541,26 @@ Partial Public Class frmPrincipal
 
                 INI.Load(ArquivoINI, False)
 
-                txtPortaIIS.Text = CType(INI.GetKeyValue("Conexao", "PORTAIIS"), String)
+                txtPortaIIS.Text = INI.GetKeyValue("Conexao", "PORTAIIS")
 
                 If txtPortaIIS.Text.Trim = "" Then
-                    txtPortaIIS.Text = CType(PortaIIS, String)
+                    txtPortaIIS.Text = PortaIIS
                 End If
 
-                txtSiteIIS.Text = CType(INI.GetKeyValue("Conexao", "SITEIIS"), String)
+                txtSiteIIS.Text = INI.GetKeyValue("Conexao", "SITEIIS")
 
                 If txtSiteIIS.Text.Trim = "" Then
-                    txtSiteIIS.Text = CType(SiteIIS, String)
-                    txtSite.Text = CType(SiteIIS, String)
+                    txtSiteIIS.Text = SiteIIS
+                    txtSite.Text = SiteIIS
                     txtSiteComp.Text = ""
                 Else
-                    txtSite.Text = CType(SiteIIS, String)
+                    txtSite.Text = SiteIIS
                     ' Recovers the complement by stripping the base site name. With SiteIIS "sgc",
                     ' a stored "sgc_x" gives "x" and a stored "sgc" gives "".
-                    txtSiteComp.Text = txtSiteIIS.Text.Replace(CType(SiteIIS + "_", String), "").Replace(CType(SiteIIS, String), "")
+                    txtSiteComp.Text = txtSiteIIS.Text.Replace(SiteIIS + "_", "").Replace(SiteIIS, "")
                 End If
 
-                DBGDB = CType(INI.GetKeyValue("Conexao", "DataBase"), String)
+                DBGDB = INI.GetKeyValue("Conexao", "DataBase")
                 indice = DBGDB.IndexOf(":")
 
                 ' Without a colon after the first character, the host and path fields keep their
@@ -570,24 +570,24 @@ Partial Public Class frmPrincipal
                     txtBase.Text = DBGDB.Substring(indice + 1, DBGDB.Length - (indice + 1))
                 End If
 
-                tTimeOut.Text = CType(INI.GetKeyValue("Conexao", "TIMEOUT"), String)
+                tTimeOut.Text = INI.GetKeyValue("Conexao", "TIMEOUT")
                 If tTimeOut.Text.Trim = "" Then tTimeOut.Text = "30"
 
-                txtDLL.Text = CType(INI.GetKeyValue("Conexao", "DLL"), String)
+                txtDLL.Text = INI.GetKeyValue("Conexao", "DLL")
 
-                chkRemoto.Checked = (CType(INI.GetKeyValue("Conexao", "Remoto"), String) = "S")
+                chkRemoto.Checked = (INI.GetKeyValue("Conexao", "Remoto") = "S")
 
-                txtIPSCPI.Text = CType(INI.GetKeyValue("ConSCPI", "Servidor"), String)
-                txtPortaSCPI.Text = CType(INI.GetKeyValue("ConSCPI", "PORTACON"), String)
-                txtAnoSCPI.Text = CType(INI.GetKeyValue("ConSCPI", "Ano"), String)
-                txtCamSCPI.Text = CType(INI.GetKeyValue("ConSCPI", "Caminho_Base_Dados"), String)
+                txtIPSCPI.Text = INI.GetKeyValue("ConSCPI", "Servidor")
+                txtPortaSCPI.Text = INI.GetKeyValue("ConSCPI", "PORTACON")
+                txtAnoSCPI.Text = INI.GetKeyValue("ConSCPI", "Ano")
+                txtCamSCPI.Text = INI.GetKeyValue("ConSCPI", "Caminho_Base_Dados")
 
-                txtIPSIP.Text = CType(INI.GetKeyValue("ConSIP", "Servidor"), String)
-                txtPortaSIP.Text = CType(INI.GetKeyValue("ConSIP", "PORTACON"), String)
-                txtCamSIP.Text = CType(INI.GetKeyValue("ConSIP", "Caminho_Base_Dados"), String)
+                txtIPSIP.Text = INI.GetKeyValue("ConSIP", "Servidor")
+                txtPortaSIP.Text = INI.GetKeyValue("ConSIP", "PORTACON")
+                txtCamSIP.Text = INI.GetKeyValue("ConSIP", "Caminho_Base_Dados")
 
-                chkRepositorio.Checked = (CType(INI.GetKeyValue("REPOSITORIO", "Ativo"), String) = "S")
-                txtRepositorio.Text = CType(INI.GetKeyValue("REPOSITORIO", "Caminho"), String)
+                chkRepositorio.Checked = (INI.GetKeyValue("REPOSITORIO", "Ativo") = "S")
+                txtRepositorio.Text = INI.GetKeyValue("REPOSITORIO", "Caminho")
 
                 INI = Nothing
 
