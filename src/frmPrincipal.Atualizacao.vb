@@ -20,10 +20,10 @@ Partial Public Class frmPrincipal
         Dim Arquivo As String
         Dim NomeZip As String
         Dim Runtime As String = ""
-        Dim CaminhoSGC As String = System.IO.Path.Combine(Application.StartupPath, "ZIP")
+        Dim CaminhoZIP As String = System.IO.Path.Combine(Application.StartupPath, "ZIP")
         Dim InstDir As String = Application.StartupPath
         Dim eRuntime As Boolean = False
-        Dim eAuxili As Boolean = False
+        Dim eAtualizar As Boolean = False
         Dim ePoolESITE As Boolean = False
         Dim FezBackApath As Boolean = False 'certifica de que o apath só será enviado 1x pro backup()
         Dim ComplSite As String = txtSiteIIS.Text.Trim
@@ -35,7 +35,7 @@ Partial Public Class frmPrincipal
         'Parte 3
         If Acao = "I" Then
             InstDir = System.IO.Path.Combine(txtCamInst.Text.Trim, "sgc")
-            CaminhoSGC = System.IO.Path.Combine(InstDir, "ZIP")
+            CaminhoZIP = System.IO.Path.Combine(InstDir, "ZIP")
             Dim diD As New DirectoryInfo(InstDir)
             If diD.Exists = False Then
                 diD.Create()
@@ -47,20 +47,20 @@ Partial Public Class frmPrincipal
             Arquivo = tabcompara.Rows(i)("DLL").ToString
             NomeZip = Arquivo.Replace(".dll", ".zip")
             NomeZip = NomeZip.Replace(".exe", ".zip")
-            eAuxili = tabcompara.Rows(i)("X").ToString = "x"
-            ePoolESITE = NomeZip.Contains("sgc_aux") And eAuxili
-            eRuntime = NomeZip.Contains("runtime") And eAuxili
+            eAtualizar = tabcompara.Rows(i)("X").ToString = "x"
+            ePoolESITE = NomeZip.Contains("sgc_aux") And eAtualizar
+            eRuntime = NomeZip.Contains("runtime") And eAtualizar
             If eRuntime Then
                 Runtime = Arquivo
             End If
-            If eAuxili Then
+            If eAtualizar Then
                 lAtualizando.Text = "Atualizando: " & NomeZip
                 Me.Update()
                 If TemAtualizacaoAtualizador = False Then
                     TemAtualizacaoAtualizador = NomeZip.Contains("sgc_atualizador")
                 End If
                 If System.IO.Path.GetExtension(NomeZip).ToUpper() = ".ZIP" Then
-                    UnZip(Path.Combine(CaminhoSGC, NomeZip), CaminhoSGC)
+                    UnZip(Path.Combine(CaminhoZIP, NomeZip), CaminhoZIP)
                 End If
 
                 If VerificarPools(Arquivo, ComplPOOL) Then
@@ -72,15 +72,15 @@ Partial Public Class frmPrincipal
         'cria o config.ini apontando para o diretorio do sgc, por padrão. caso tenha um config.ini na pasta files usa ele
         INI = New IniFile
         INI.SetKeyValue("Conexao", "Diretorio", InstDir)
-        INI.Save(System.IO.Path.Combine(CaminhoSGC, "config.ini"))
+        INI.Save(System.IO.Path.Combine(CaminhoZIP, "config.ini"))
         INI = Nothing
-        Dim ArquivoINI As String = System.IO.Path.Combine(InstDir, "files")
-        If File.Exists(System.IO.Path.Combine(ArquivoINI, "config.ini")) Then
-            CopyFileWithProgress(System.IO.Path.Combine(ArquivoINI, "config.ini"), System.IO.Path.Combine(CaminhoSGC, "config.ini"))
+        Dim PastaINI As String = System.IO.Path.Combine(InstDir, "files")
+        If File.Exists(System.IO.Path.Combine(PastaINI, "config.ini")) Then
+            CopyFileWithProgress(System.IO.Path.Combine(PastaINI, "config.ini"), System.IO.Path.Combine(CaminhoZIP, "config.ini"))
         Else
             INI = New IniFile
             INI.SetKeyValue("Conexao", "Diretorio", InstDir)
-            INI.Save(System.IO.Path.Combine(CaminhoSGC, "config.ini"))
+            INI.Save(System.IO.Path.Combine(CaminhoZIP, "config.ini"))
             INI = Nothing
         End If
 
@@ -88,9 +88,9 @@ Partial Public Class frmPrincipal
             Arquivo = tabcompara.Rows(i)("DLL").ToString
             NomeZip = Arquivo.Replace(".dll", ".zip")
             NomeZip = NomeZip.Replace(".exe", ".zip")
-            eAuxili = tabcompara.Rows(i)("X").ToString = "x"
-            ePoolESITE = NomeZip.Contains("sgc_aux") And eAuxili
-            eRuntime = NomeZip.Contains("runtime") And eAuxili
+            eAtualizar = tabcompara.Rows(i)("X").ToString = "x"
+            ePoolESITE = NomeZip.Contains("sgc_aux") And eAtualizar
+            eRuntime = NomeZip.Contains("runtime") And eAtualizar
             If eRuntime Then
                 Runtime = Arquivo
             End If
@@ -98,13 +98,13 @@ Partial Public Class frmPrincipal
             Me.Update()
             Dim criarPOOL As Boolean = False
 
-            If eAuxili Then
+            If eAtualizar Then
                 If eRuntime Then
-                    Call ExecFile(System.IO.Path.Combine(CaminhoSGC, Runtime), "", True)
-                    Call CopyFileWithProgress(System.IO.Path.Combine(CaminhoSGC, Runtime), System.IO.Path.Combine(InstDir, Runtime))
+                    Call ExecFile(System.IO.Path.Combine(CaminhoZIP, Runtime), "", True)
+                    Call CopyFileWithProgress(System.IO.Path.Combine(CaminhoZIP, Runtime), System.IO.Path.Combine(InstDir, Runtime))
                 ElseIf ePoolESITE Then
-                    Call ExecFile(System.IO.Path.Combine(CaminhoSGC, "sgc_aux.exe"), "", True)
-                    Call CopyFileWithProgress(System.IO.Path.Combine(CaminhoSGC, "sgc_aux.exe"), System.IO.Path.Combine(InstDir, "sgc_aux.exe"))
+                    Call ExecFile(System.IO.Path.Combine(CaminhoZIP, "sgc_aux.exe"), "", True)
+                    Call CopyFileWithProgress(System.IO.Path.Combine(CaminhoZIP, "sgc_aux.exe"), System.IO.Path.Combine(InstDir, "sgc_aux.exe"))
                 Else
                     criarPOOL = Not File.Exists(Path.Combine(InstDir, Arquivo))
                     If FezBackApath = False Then
@@ -115,17 +115,17 @@ Partial Public Class frmPrincipal
                             FezBackApath = True
                         End If
                     End If
-                    Call CopyFileWithProgress(System.IO.Path.Combine(CaminhoSGC, Arquivo), Path.Combine(InstDir, Arquivo))
+                    Call CopyFileWithProgress(System.IO.Path.Combine(CaminhoZIP, Arquivo), Path.Combine(InstDir, Arquivo))
 
                     'se tem o cfg é serviço, ai deve ser copiado manualmente o deployer
-                    If System.IO.File.Exists(System.IO.Path.Combine(CaminhoSGC, Arquivo.Replace(".dll", ".cfg"))) _
+                    If System.IO.File.Exists(System.IO.Path.Combine(CaminhoZIP, Arquivo.Replace(".dll", ".cfg"))) _
                             And Arquivo.Contains(".dll") Then
                         Dim ArqDeployer As String = Arquivo.Replace(".dll", "_srv.exe")
                         Dim NomeDEP As String = ArqDeployer.Replace(".exe", ".dep")
                         Dim NomeCFG As String = Arquivo.Replace(".dll", ".cfg")
                         Dim NomeEXE As String = ArqDeployer.Replace(".exe", "")
 
-                        If System.IO.File.Exists(System.IO.Path.Combine(CaminhoSGC, ArqDeployer)) Then
+                        If System.IO.File.Exists(System.IO.Path.Combine(CaminhoZIP, ArqDeployer)) Then
                             'copia pra subpasta /deploy e tem que renomear .deployer para o .dep
                             For Each objProcess As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName(NomeEXE)
                                 objProcess.Kill()
@@ -138,13 +138,13 @@ Partial Public Class frmPrincipal
                                     System.IO.File.Delete(ArquivoDep)
                                 Next
                             End If
-                            CopyFileWithProgress(System.IO.Path.Combine(CaminhoSGC, ArqDeployer), System.IO.Path.Combine(di.FullName, ArqDeployer))
+                            CopyFileWithProgress(System.IO.Path.Combine(CaminhoZIP, ArqDeployer), System.IO.Path.Combine(di.FullName, ArqDeployer))
                             My.Computer.FileSystem.RenameFile(System.IO.Path.Combine(di.FullName, ArqDeployer), NomeDEP)
                             If Not System.IO.File.Exists(System.IO.Path.Combine(InstDir, NomeCFG)) Then
-                                CopyFileWithProgress(System.IO.Path.Combine(CaminhoSGC, NomeCFG), System.IO.Path.Combine(InstDir, NomeCFG))
+                                CopyFileWithProgress(System.IO.Path.Combine(CaminhoZIP, NomeCFG), System.IO.Path.Combine(InstDir, NomeCFG))
                             End If
                             If Not System.IO.File.Exists(System.IO.Path.Combine(InstDir, ArqDeployer)) Then
-                                CopyFileWithProgress(System.IO.Path.Combine(CaminhoSGC, ArqDeployer), System.IO.Path.Combine(InstDir, ArqDeployer))
+                                CopyFileWithProgress(System.IO.Path.Combine(CaminhoZIP, ArqDeployer), System.IO.Path.Combine(InstDir, ArqDeployer))
                             End If
                         End If
                     End If
@@ -401,7 +401,6 @@ Partial Public Class frmPrincipal
     End Function
 
     Private Sub CriaWebConfig(caminho As String, arquivo As String)
-        Dim conteudo As String
         Dim arquivoCaminho As String
         arquivoCaminho = IO.Path.Combine(caminho, "web.config")
         If File.Exists(arquivoCaminho) Then

@@ -8,44 +8,43 @@ Partial Public Class frmPrincipal
     Private Sub frmPrincipal_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If TemAtualizacaoAtualizador Then
 
-            Dim strCaminhoAC As String = IO.Path.Combine(Application.StartupPath, "ZIP")
-            Dim strCaminhoWS As String = Application.StartupPath
+            Dim strCaminhoZIP As String = IO.Path.Combine(Application.StartupPath, "ZIP")
 
-            If Acao = "I" Then strCaminhoAC = IO.Path.Combine(IO.Path.Combine(txtCamInst.Text.Trim(), "sgc"), "ZIP")
+            If Acao = "I" Then strCaminhoZIP = IO.Path.Combine(IO.Path.Combine(txtCamInst.Text.Trim(), "sgc"), "ZIP")
 
-            If IO.File.Exists(IO.Path.Combine(strCaminhoAC, "sgc_atualizador.exe")) Then
-                ExecFile(IO.Path.Combine(strCaminhoAC, "sgc_atualizador.exe"), "", False)
+            If IO.File.Exists(IO.Path.Combine(strCaminhoZIP, "sgc_atualizador.exe")) Then
+                ExecFile(IO.Path.Combine(strCaminhoZIP, "sgc_atualizador.exe"), "", False)
             End If
         End If
     End Sub
     Private Sub btnFB32_Click(sender As Object, e As EventArgs) Handles btnFB32.Click
-        Dim strCaminhoWS As String = Application.StartupPath
-        Dim strCaminhoAC As String = IO.Path.Combine(strCaminhoWS, "ZIP")
+        Dim strCaminhoApp As String = Application.StartupPath
+        Dim strCaminhoZIP As String = IO.Path.Combine(strCaminhoApp, "ZIP")
 
-        If IO.File.Exists(IO.Path.Combine(strCaminhoWS, "Firebird_2.5_win32.exe")) Then
-            ExecFile(IO.Path.Combine(strCaminhoWS, "Firebird_2.5_win32.exe"), "", True)
+        If IO.File.Exists(IO.Path.Combine(strCaminhoApp, "Firebird_2.5_win32.exe")) Then
+            ExecFile(IO.Path.Combine(strCaminhoApp, "Firebird_2.5_win32.exe"), "", True)
         Else
-            My.Computer.Network.DownloadFile(strFirebird32, IO.Path.Combine(strCaminhoAC, "Firebird_2.5_win32.exe.zip"), "", "", True, 1000, True)
+            My.Computer.Network.DownloadFile(strFirebird32, IO.Path.Combine(strCaminhoZIP, "Firebird_2.5_win32.exe.zip"), "", "", True, 1000, True)
 
-            If IO.File.Exists(IO.Path.Combine(strCaminhoAC, "Firebird_2.5_win32.exe.zip")) Then
-                UnZip(IO.Path.Combine(strCaminhoAC, "Firebird_2.5_win32.exe.zip"), strCaminhoWS, False)
-                ExecFile(IO.Path.Combine(strCaminhoWS, "Firebird_2.5_win32.exe"), "", True)
+            If IO.File.Exists(IO.Path.Combine(strCaminhoZIP, "Firebird_2.5_win32.exe.zip")) Then
+                UnZip(IO.Path.Combine(strCaminhoZIP, "Firebird_2.5_win32.exe.zip"), strCaminhoApp, False)
+                ExecFile(IO.Path.Combine(strCaminhoApp, "Firebird_2.5_win32.exe"), "", True)
             End If
         End If
     End Sub
 
     Private Sub btnFB64_Click(sender As Object, e As EventArgs) Handles btnFB64.Click
-        Dim strCaminhoWS As String = Application.StartupPath
-        Dim strCaminhoAC As String = IO.Path.Combine(strCaminhoWS, "ZIP")
+        Dim strCaminhoApp As String = Application.StartupPath
+        Dim strCaminhoZIP As String = IO.Path.Combine(strCaminhoApp, "ZIP")
 
-        If IO.File.Exists(IO.Path.Combine(strCaminhoWS, "Firebird_2.5_x64.exe")) Then
-            ExecFile(IO.Path.Combine(strCaminhoWS, "Firebird_2.5_x64.exe"), "", True)
+        If IO.File.Exists(IO.Path.Combine(strCaminhoApp, "Firebird_2.5_x64.exe")) Then
+            ExecFile(IO.Path.Combine(strCaminhoApp, "Firebird_2.5_x64.exe"), "", True)
         Else
-            My.Computer.Network.DownloadFile(strFirebird64, IO.Path.Combine(strCaminhoAC, "Firebird_2.5_x64.exe.zip"), "", "", True, 1000, True)
+            My.Computer.Network.DownloadFile(strFirebird64, IO.Path.Combine(strCaminhoZIP, "Firebird_2.5_x64.exe.zip"), "", "", True, 1000, True)
 
-            If IO.File.Exists(IO.Path.Combine(strCaminhoAC, "Firebird_2.5_x64.exe.zip")) Then
-                UnZip(IO.Path.Combine(strCaminhoAC, "Firebird_2.5_x64.exe.zip"), strCaminhoWS, False)
-                ExecFile(IO.Path.Combine(strCaminhoWS, "Firebird_2.5_x64.exe"), "", True)
+            If IO.File.Exists(IO.Path.Combine(strCaminhoZIP, "Firebird_2.5_x64.exe.zip")) Then
+                UnZip(IO.Path.Combine(strCaminhoZIP, "Firebird_2.5_x64.exe.zip"), strCaminhoApp, False)
+                ExecFile(IO.Path.Combine(strCaminhoApp, "Firebird_2.5_x64.exe"), "", True)
             End If
         End If
     End Sub
@@ -319,25 +318,25 @@ Partial Public Class frmPrincipal
     End Sub
 
     Private Sub btnBcoVazio_Click(sender As Object, e As EventArgs) Handles btnBcoVazio.Click
-        Dim strCaminhoWS As String = Application.StartupPath
-        Dim strCaminhoAC As String = IO.Path.Combine(strCaminhoWS, "ZIP")
+        Dim strCaminhoApp As String = Application.StartupPath
+        Dim strCaminhoZIP As String = IO.Path.Combine(strCaminhoApp, "ZIP")
 
-        Dim diretorio As New IO.DirectoryInfo(strCaminhoAC)
+        Dim diretorio As New IO.DirectoryInfo(strCaminhoZIP)
 
         If Not diretorio.Exists Then
             diretorio.Create()
         End If
 
-        My.Computer.Network.DownloadFile(strBancoVazio, IO.Path.Combine(strCaminhoAC, "BancoVazio.zip"), "", "", True, 1000, True)
+        My.Computer.Network.DownloadFile(strBancoVazio, IO.Path.Combine(strCaminhoZIP, "BancoVazio.zip"), "", "", True, 1000, True)
 
-        If IO.File.Exists(IO.Path.Combine(strCaminhoAC, "BancoVazio.zip")) Then
-            Dim diretorioBv As New IO.DirectoryInfo(IO.Path.Combine(strCaminhoWS, "BancoVazio"))
+        If IO.File.Exists(IO.Path.Combine(strCaminhoZIP, "BancoVazio.zip")) Then
+            Dim diretorioBv As New IO.DirectoryInfo(IO.Path.Combine(strCaminhoApp, "BancoVazio"))
 
             If Not diretorioBv.Exists Then
                 diretorioBv.Create()
             End If
 
-            UnZip(IO.Path.Combine(strCaminhoAC, "BancoVazio.zip"), IO.Path.Combine(strCaminhoWS, "BancoVazio"), False)
+            UnZip(IO.Path.Combine(strCaminhoZIP, "BancoVazio.zip"), IO.Path.Combine(strCaminhoApp, "BancoVazio"), False)
         End If
     End Sub
 

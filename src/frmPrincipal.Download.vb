@@ -417,13 +417,13 @@ Partial Public Class frmPrincipal
         Dim ArquivoDLL As String
         Dim DiretorioServidor As String
         Dim PortaServidor As String
-        Dim PastaZIP As String
+        Dim PastaSGC As String
 
         'aqui começa instalação local
 
         DiretorioServidor = txtCamInst.Text.Trim
 
-        PastaZIP = System.IO.Path.Combine(txtCamInst.Text.Trim, "sgc")
+        PastaSGC = System.IO.Path.Combine(txtCamInst.Text.Trim, "sgc")
         PortaServidor = txtPortaInst.Text.Trim
 
         Dim MapNomeSite As String = txtSite.Text
@@ -456,8 +456,8 @@ Partial Public Class frmPrincipal
                 Update()
                 myIIS.checkApplicationPool(RetornaPoolPadrao(ArquivoDLL) + IIf(txtSiteComp.Text.Trim <> "", "_" & txtSiteComp.Text.Trim, ""))
                 myIIS.StopApplicationPool(RetornaPoolPadrao(ArquivoDLL) + IIf(txtSiteComp.Text.Trim <> "", "_" & txtSiteComp.Text.Trim, ""))
-                myIIS.checkISAPIRestriction(ArquivoDLL + IIf(txtSiteComp.Text.Trim <> "", "_" & txtSiteComp.Text.Trim, ""), System.IO.Path.Combine(PastaZIP, ArquivoDLL))
-                myIIS.checkApplication(Path.GetFileNameWithoutExtension(ArquivoDLL), PastaZIP, txtUserName.Text.Trim, txtPassword.Text.Trim)
+                myIIS.checkISAPIRestriction(ArquivoDLL + IIf(txtSiteComp.Text.Trim <> "", "_" & txtSiteComp.Text.Trim, ""), System.IO.Path.Combine(PastaSGC, ArquivoDLL))
+                myIIS.checkApplication(Path.GetFileNameWithoutExtension(ArquivoDLL), PastaSGC, txtUserName.Text.Trim, txtPassword.Text.Trim)
             End If
 
         Next
@@ -479,7 +479,7 @@ Partial Public Class frmPrincipal
 
         myIIS.SalvaConfiguracoes()
 
-        CriaWebConfig(PastaZIP, "sgc.dll")
+        CriaWebConfig(PastaSGC, "sgc.dll")
 
     End Sub
 

@@ -98,7 +98,7 @@ Partial Public Class frmPrincipal
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnSair.Click
+    Private Sub btnSair_Click(sender As Object, e As EventArgs) Handles btnSair.Click
         Me.Close()
     End Sub
 
@@ -133,10 +133,10 @@ Partial Public Class frmPrincipal
     ''' otherwise it goes to step 2 and starts the download.
     ''' </summary>
     Private Sub btnProximoEtapa1_Click(sender As System.Object, e As System.EventArgs) Handles btnProximoEtapa1.Click
-        Dim diri As DirectoryInfo
-        Dim diri2 As DirectoryInfo
-        Dim diri3 As DirectoryInfo
-        Dim diri4 As DirectoryInfo
+        Dim dirInstalacao As DirectoryInfo
+        Dim dirSGC As DirectoryInfo
+        Dim dirZIP As DirectoryInfo
+        Dim dirFiles As DirectoryInfo
 
         btnCamInst.Image = My.Resources.pasta
         btnPacote.Image = My.Resources.pasta
@@ -150,28 +150,28 @@ Partial Public Class frmPrincipal
             Else
                 ' The folders are created before the port and site name are checked, so they
                 ' remain even when validation stops below.
-                diri = New DirectoryInfo(txtCamInst.Text.Trim())
-                If diri.Exists = False Then
-                    diri.Create()
+                dirInstalacao = New DirectoryInfo(txtCamInst.Text.Trim())
+                If dirInstalacao.Exists = False Then
+                    dirInstalacao.Create()
                 End If
 
-                diri2 = New DirectoryInfo(System.IO.Path.Combine(txtCamInst.Text.Trim(), "sgc"))
-                If diri2.Exists = False Then
-                    diri2.Create()
+                dirSGC = New DirectoryInfo(System.IO.Path.Combine(txtCamInst.Text.Trim(), "sgc"))
+                If dirSGC.Exists = False Then
+                    dirSGC.Create()
                 End If
 
                 ' Example: site "loja" with complement "02" gives "loja_02"; with an empty
                 ' complement it gives "loja".
                 txtSiteIIS.Text = txtSite.Text.Trim() + IIf(Not txtSiteComp.Text.Trim() = "", "_" & txtSiteComp.Text.Trim(), "")
 
-                diri3 = New DirectoryInfo(System.IO.Path.Combine(diri2.FullName, "ZIP"))
-                If diri3.Exists = False Then
-                    diri3.Create()
+                dirZIP = New DirectoryInfo(System.IO.Path.Combine(dirSGC.FullName, "ZIP"))
+                If dirZIP.Exists = False Then
+                    dirZIP.Create()
                 End If
 
-                diri4 = New DirectoryInfo(System.IO.Path.Combine(diri2.FullName, "files"))
-                If diri4.Exists = False Then
-                    diri4.Create()
+                dirFiles = New DirectoryInfo(System.IO.Path.Combine(dirSGC.FullName, "files"))
+                If dirFiles.Exists = False Then
+                    dirFiles.Create()
                 End If
 
                 btnCamInst.Image = My.Resources.pasta_ok
@@ -211,12 +211,12 @@ Partial Public Class frmPrincipal
                         ' Repaints the label before the unzip blocks the UI thread.
                         Me.Update()
                         ' What an earlier package or download left in ZIP must not pass for this package's.
-                        ApagarArquivo(System.IO.Path.Combine(diri3.FullName, "sgc.zip"))
-                        ApagarArquivo(System.IO.Path.Combine(diri3.FullName, "versao_sgc.zip"))
-                        UnZip(txtPacote.Text, diri3.FullName, False)
+                        ApagarArquivo(System.IO.Path.Combine(dirZIP.FullName, "sgc.zip"))
+                        ApagarArquivo(System.IO.Path.Combine(dirZIP.FullName, "versao_sgc.zip"))
+                        UnZip(txtPacote.Text, dirZIP.FullName, False)
                         ' A valid package must contain both sgc.zip and versao_sgc.zip at its top
                         ' level.
-                        If Not File.Exists(System.IO.Path.Combine(diri3.FullName, "sgc.zip")) Then
+                        If Not File.Exists(System.IO.Path.Combine(dirZIP.FullName, "sgc.zip")) Then
                             MessageBox.Show("O arquivo de pacote de instalação informado não é válido.", "Atenção", MessageBoxButtons.OK, MessageBoxIcon.Stop)
                             txtPacote.Focus()
                             lValidaPacote.Text = "Pacote inválido."
@@ -224,7 +224,7 @@ Partial Public Class frmPrincipal
                             btnPacote.Image = My.Resources.pasta_erro
                             Exit Sub
                         End If
-                        If Not File.Exists(System.IO.Path.Combine(diri3.FullName, "versao_sgc.zip")) Then
+                        If Not File.Exists(System.IO.Path.Combine(dirZIP.FullName, "versao_sgc.zip")) Then
                             MessageBox.Show("O arquivo de pacote de instalação informado não é válido.", "Atenção", MessageBoxButtons.OK, MessageBoxIcon.Stop)
                             txtPacote.Focus()
                             lValidaPacote.Text = "Pacote inválido."
@@ -246,9 +246,9 @@ Partial Public Class frmPrincipal
 
                         ' Second unpack: versao_sgc.zip must yield versao_sgc.xml, which the
                         ' comparison list is built from.
-                        UnZip(System.IO.Path.Combine(diri3.FullName, "versao_sgc.zip"), diri3.FullName, False)
+                        UnZip(System.IO.Path.Combine(dirZIP.FullName, "versao_sgc.zip"), dirZIP.FullName, False)
                         'monta tabela de versoes (compara) apartir do arquivo versao_sgc.xml e manda listar no grid
-                        CarregaComparaInstalacao(System.IO.Path.Combine(diri3.FullName, "versao_sgc.xml"))
+                        CarregaComparaInstalacao(System.IO.Path.Combine(dirZIP.FullName, "versao_sgc.xml"))
 
                         ' The package path skips step 2 and its download entirely.
                         btnAtualizar_Click(sender, e)
