@@ -1,6 +1,6 @@
 Imports FirebirdSql.Data.FirebirdClient
 
-''' <summary>Job 9: the configuration's checks, and files\config.ini written and read back.</summary>
+''' <summary>The configuration's checks, and files\config.ini written and read back.</summary>
 Public Class ConfigTests
     ''' <summary>SYSDBA's password as btnProxInst sends it, for the length of the call given.</summary>
     Private Sub ComSenhaDoConfigurador(acao As Action)

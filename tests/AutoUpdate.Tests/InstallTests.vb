@@ -1,6 +1,6 @@
 Imports Microsoft.Web.Administration
 
-''' <summary>Jobs 7 (install online) and 8 (install offline from a package).</summary>
+''' <summary>Install online, and install offline from a package.</summary>
 Public Class InstallTests
     Private Function Pacotes(destino As String) As String()
         Return {Versoes(destino, "sgc.dll", "1.0.0.0", "sgc_aux.exe", "1.0.0.0"),

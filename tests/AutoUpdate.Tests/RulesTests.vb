@@ -1,6 +1,6 @@
 Imports Microsoft.Web.Administration
 
-''' <summary>The rules that myIIS_Server and IniFile carry for the jobs, and ExecSQL's handling of a script.</summary>
+''' <summary>The rules that myIIS_Server and IniFile carry for the wizard, and ExecSQL's handling of a script.</summary>
 Public Class RulesTests
     <Teste>
     Public Sub IIS_WhatIsSaved_IsFoundByTheNextRun_WhatIsRemoved_IsGone()

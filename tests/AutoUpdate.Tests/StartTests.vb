@@ -1,4 +1,4 @@
-''' <summary>Job 1 (start) and job 2 (Sair).</summary>
+''' <summary>The start, and Sair.</summary>
 Public Class StartTests
     <Teste>
     Public Sub Start_WithoutTheSite_OffersInstall_WithIt_OffersUpdateAndConfiguration()

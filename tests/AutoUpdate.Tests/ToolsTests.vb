@@ -1,7 +1,7 @@
 Imports Microsoft.Web.Administration
 
-''' <summary>Jobs 3 (connection retry), 10 (Firebird installers), 11 (empty database), 12 (pickers
-''' and Voltar) and 13 (the wait).</summary>
+''' <summary>The connection retry, the Firebird installers, the empty database, the pickers and Voltar,
+''' and the wait.</summary>
 Public Class ToolsTests
     <Teste>
     Public Sub ConnectionRetry_TriesEvery3Seconds_UntilTheConnectionIsBack()

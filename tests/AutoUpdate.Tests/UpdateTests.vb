@@ -1,6 +1,6 @@
 Imports Microsoft.Web.Administration
 
-''' <summary>Jobs 4 (update online), 5 (update from a repository folder) and 6 (self-update).</summary>
+''' <summary>Update online, update from a repository folder, and the updater's self-update.</summary>
 Public Class UpdateTests
     ''' <summary>sgc.dll 1.1.0.0 and a new sgc_rel.dll to update; sgc_cad.dll already current.</summary>
     Private Sub Pacotes(destino As String)
